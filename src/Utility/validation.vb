@@ -1,0 +1,34 @@
+Imports System.Text.RegularExpressions
+
+Namespace Utility
+
+    Public NotInheritable Class Validation
+
+        ''' <summary>
+        ''' Only the prefix is checked, ignoring case. Nothing makes ToLower throw, which returns
+        ''' False.
+        ''' </summary>
+        Public Shared Function IsValidUri(ByVal uri As String) As Boolean
+            Try
+                uri = uri.ToLower
+
+                Return uri.StartsWith("http://") OrElse _
+                    uri.StartsWith("https://") OrElse _
+                    uri.StartsWith("www.")
+            Catch ex As Exception
+                Return False
+            End Try
+            
+        End Function
+
+        Public Shared Function IsValidPath(ByVal path As String) As Boolean
+            ' Needs "X:" or "\" then "\" or "\name" segments. "C:\" and "C:\a\b.txt" match,
+            ' "C:\a\" does not.
+            Dim osObjectPattern As New Regex("^(([a-zA-Z]\:)|(\\))(\\{1}|((\\{1})[^\\]([^/:*?<>""|]*))+)$")
+
+            Return osObjectPattern.IsMatch(path)
+        End Function
+
+    End Class
+
+End Namespace
