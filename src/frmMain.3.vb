@@ -157,6 +157,21 @@ Partial Public Class frmMain
 
     End Sub
 
+    ''' <summary>
+    ''' With the AutorunInf option on, the suite folder gets an XAutorun.ini that starts the launcher.
+    ''' </summary>
+    Private Sub CreateAutoInf()
+        If COptions.AutorunInf AndAlso Not IO.File.Exists("XAutorun.ini") Then
+            Dim oIni As New IniFile("XAutorun.ini")
+            oIni("autorun", "open") = IO.Path.GetFileName(Application.ExecutablePath)
+            oIni("autorun", "icon") = IO.Path.GetFileName(Application.ExecutablePath)
+        End If
+    End Sub
+
+    Private Shared Function DefaultIcon(ByVal c As MenuComponent) As Bitmap
+        Return NotifyIconController.GetBitMap(c)
+    End Function
+
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Nasconde la forma anche se IOloder l'ha caricata posizionandola correttamente
         If Not COptions.StartUpShowPanel AndAlso COptions.ActiveTrayIcon Then

@@ -2,7 +2,7 @@ Namespace Utility
 	Public Class Message
 		#Region " Constructors "
 
-			Private Sub New()
+			Protected Sub New()
 			End Sub
 
 		#End Region
