@@ -3,7 +3,7 @@
 set -uo pipefail
 cd "$(dirname "$0")"
 export LANG=en_US.UTF-8
-dotnet build tests/peldeVio.Tests.vbproj -c Release -nologo -v q || exit 1
+dotnet build tests/peldeVio.Tests.vbproj -c Release -nologo -v q -clp:ErrorsOnly || exit 1
 out=$(mktemp)
 xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
   tests/bin/Release/net48/peldeVio.Tests.dll "$@" | tee "$out"

@@ -16,7 +16,7 @@ Public Class AdminListener
         props("rejectRemoteRequests") = True
         props("secure") = True
         Dim ch As New TcpChannel(props, Nothing, Nothing)
-        ChannelServices.RegisterChannel(ch, True)
+        ChannelServices.RegisterChannel(ch, RemoteConnector.IsSecured(ch))
 
         RemotingConfiguration.RegisterWellKnownServiceType _
             (GetType(RemoteOperations), "RemoteOperations", _

@@ -25,7 +25,7 @@ Public Class LocalOperations
 		Try
 			' Opened with ChangePermissions so the access rule can be rewritten before any
 			' value is written.
-			UserChoiceRegKey = Registry.CurrentUser.OpenSubKey(sRegUserChoice, RegistryKeyPermissionCheck.ReadWriteSubTree, RegistryRights.ChangePermissions Or RegistryRights.QueryValues Or RegistryRights.ReadPermissions Or RegistryRights.EnumerateSubKeys Or RegistryRights.Notify)
+			UserChoiceRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sRegUserChoice, RegistryKeyPermissionCheck.ReadWriteSubTree, RegistryRights.ChangePermissions Or RegistryRights.QueryValues Or RegistryRights.ReadPermissions Or RegistryRights.EnumerateSubKeys Or RegistryRights.Notify)
 
 			If Not UserChoiceRegKey Is Nothing Then
 				Dim regSecurity As RegistrySecurity = UserChoiceRegKey.GetAccessControl(AccessControlSections.All)
@@ -42,12 +42,12 @@ Public Class LocalOperations
 					UserChoiceRegKey.Close()
 					' Reopened writable because the first handle was not opened with the right
 					' to set values.
-					UserChoiceRegKey = Registry.CurrentUser.OpenSubKey(sRegUserChoice, True)
+					UserChoiceRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sRegUserChoice, True)
 					UserChoiceRegKey.SetValue("progid", className)
 				End If
 				UserChoiceRegKey.Close()
 
-				Using RegFileKey As RegistryKey = Registry.CurrentUser.OpenSubKey(KEY_SOFTWARE_EXPLORER_FILE_EXTS & "\." & ext)
+				Using RegFileKey As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KEY_SOFTWARE_EXPLORER_FILE_EXTS & "\." & ext)
 					If Not RegFileKey Is Nothing Then
 						' Deleting and recreating UserChoice drops the values and rules set
 						' above. The new key holds only ProgId = "Applications\" & className.

@@ -36,7 +36,7 @@ Public Class RemoteConnector
             For Each c As IChannel In ChannelServices.RegisteredChannels
                 If c.ChannelName = "tcp" Then
                     ChannelServices.UnregisterChannel(c)
-                    ChannelServices.RegisterChannel(oPreviousChannel, oPreviousChannel.IsSecured)
+                    ChannelServices.RegisterChannel(oPreviousChannel, IsSecured(oPreviousChannel))
                     Exit For
                 End If
             Next
@@ -55,9 +55,10 @@ Public Class RemoteConnector
 
     Private Shared Function RegisterChannel() As IChannel
         Dim oPrevious As TcpChannel = Nothing
-        Dim bSecure As Boolean = True
+        ' Mono's TcpChannel cannot be secured (it has no IsSecured): there it is registered unsecured.
+        Dim bSecure As Boolean = GetType(TcpChannel).GetProperty("IsSecured") IsNot Nothing
         For Each c As IChannel In ChannelServices.RegisteredChannels
-            If c.ChannelName = "tcp" AndAlso CType(c, TcpChannel).IsSecured <> bSecure Then
+            If c.ChannelName = "tcp" AndAlso IsSecured(c) <> bSecure Then
                 oPrevious = CType(c, TcpChannel)
                 ChannelServices.UnregisterChannel(c)
                 Exit For
@@ -74,6 +75,14 @@ Public Class RemoteConnector
             ChannelServices.RegisterChannel(New TcpChannel(), bSecure)
         End If
         Return oPrevious
+    End Function
+
+    ''' <summary>
+    ''' The channel's IsSecured, read by name because Mono's TcpChannel lacks it (False there).
+    ''' </summary>
+    Friend Shared Function IsSecured(ByVal c As IChannel) As Boolean
+        Dim pi As Reflection.PropertyInfo = c.GetType().GetProperty("IsSecured")
+        Return pi IsNot Nothing AndAlso CBool(pi.GetValue(c, Nothing))
     End Function
 
     Private Shared Function RemoteFactory() As RemoteOperations

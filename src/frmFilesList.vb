@@ -96,12 +96,12 @@ Public Class frmFilesList
     '--------------------------------------------------------------------------------------------------
     Private Delegate Sub RepackageNotify_Callback(ByVal state As RePackageEventArgs)
     ''' <summary>
-    ''' Runs on the form's thread. Calls from other threads are posted with BeginInvoke and return
-    ''' before the checks change.
+    ''' Runs on the form's thread. Calls from other threads wait with Invoke until the checks have
+    ''' changed, so the remove list built next sees them.
     ''' </summary>
     Private Sub SetBranchCheck(ByVal value As Boolean, ByVal node As TreeNode)
         If Me.InvokeRequired Then
-            Me.BeginInvoke(SetBranchCheckCallBack, value, node)
+            Me.Invoke(SetBranchCheckCallBack, value, node)
         Else
             For Each ChildNode As TreeNode In node.Nodes
                 ' Skipping equal values avoids a pointless AfterCheck event for each node.

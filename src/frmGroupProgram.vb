@@ -60,6 +60,8 @@ Public Class frmGroupProgram
             '
             Me.LoadIcons()
             '
+            ' The default instance is reused, so the links of the previous group go first.
+            Me.lsvLinks.Items.Clear()
             For Each sLink As String In oValue.Links
                 Dim oItem As ListViewItem = Me.lsvLinks.Items.Add(sLink)
                 ' The image key is the link type's enum name. It must match the keys added in

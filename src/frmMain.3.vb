@@ -16,7 +16,6 @@ Partial Public Class frmMain
     Inherits SnappedForm
 
     Dim bResizing As Boolean = False
-    Dim m_oXInstaller As New XInstaller()
 
 #Region "Construct and Load"
     Public Sub New()
@@ -24,7 +23,7 @@ Partial Public Class frmMain
         InitializeComponent()
 
         ' Installa le liste di immagini dell'Interfaccia Utente per il controllo Treeview
-        TreeViewMenu.ImageList = imlTree
+        DirectCast(TreeViewMenu, TreeView).ImageList = imlTree
 
         ' Installa le liste di immagini dell'Interfaccia Utente per tutti i controlli
         ResourceManagerLite.ManageResource(Me)

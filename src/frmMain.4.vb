@@ -206,8 +206,8 @@ Partial Public Class frmMain
                 End If
                 m_HeaderImage = New Bitmap(NewSize.Width, NewSize.Height, imgHeader.PixelFormat)
                 ' Matching the resolutions keeps DrawImage with pixel units from rescaling the
-                ' source slices.
-                imgHeader.SetResolution(Me.m_HeaderImage.HorizontalResolution, Me.m_HeaderImage.VerticalResolution)
+                ' source slices. Mono gives a new Bitmap resolution 0, which SetResolution refuses.
+                If Me.m_HeaderImage.HorizontalResolution > 0 Then imgHeader.SetResolution(Me.m_HeaderImage.HorizontalResolution, Me.m_HeaderImage.VerticalResolution)
 
                 ' The centre part is the header minus its two SX-pixel edges, centred in the
                 ' panel. Example: panel 300 wide, header 104 wide, so the centre is 100 wide and x
@@ -253,7 +253,8 @@ Partial Public Class frmMain
 
 #Region "Software installer"
 
-    Private WithEvents m_oXInstaller As XInstaller
+    Private WithEvents m_oXInstaller As New XInstaller()
+    Private m_SplashInstalling As frmOperationInProgress
     Private Sub thAsyncInstallXSoftware()
         Try
             ' A new thread does not take the UI culture chosen in the options, so it is set here

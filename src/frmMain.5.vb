@@ -156,10 +156,11 @@ Partial Public Class frmMain
                     m_Form.m_TabStatsController.PgmCount -= 1
             End Select
             ' delete it from treeview
-            oTwSelectedNode.Parent.Nodes.Remove(oTwSelectedNode.TreeNodeItem)
+            Dim oTwParent As ITreeNodeComponent = oTwSelectedNode.Parent
+            oTwParent.Nodes.Remove(oTwSelectedNode.TreeNodeItem)
             ' Selection moves to the parent only when the parent is a category. Under the root
             ' nothing is selected afterwards.
-            If oTwSelectedNode.Parent.Type <> ElementType.Root Then m_Form.TreeViewMenu.SelectedNode = oTwSelectedNode.Parent.TreeNodeItem
+            If oTwParent.Type <> ElementType.Root Then m_Form.TreeViewMenu.SelectedNode = oTwParent.TreeNodeItem
             ' no more change mediated here!
             ChangesMediator.Istance().NodeRemoved(Me, oXSelectedItem)
         End Sub

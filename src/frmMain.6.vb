@@ -755,10 +755,14 @@ Partial Public Class frmMain
                     Case COptions.enuActionClickLeft.ShowMenu
                         Dim notifyType As Type = GetType(NotifyIcon)
                         ' NotifyIcon has no public method to open its ContextMenuStrip, so its
-                        ' non-public ShowContextMenu is called through reflection. If that member
-                        ' is absent, GetMethod returns Nothing and Invoke throws.
+                        ' non-public ShowContextMenu is called through reflection. Where that member
+                        ' is absent (Mono), the menu is shown at the cursor.
                         Dim m As MethodInfo = notifyType.GetMethod("ShowContextMenu", BindingFlags.Instance Or BindingFlags.NonPublic)
-                        m.Invoke(sender, Nothing)
+                        If m IsNot Nothing Then
+                            m.Invoke(sender, Nothing)
+                        Else
+                            m_Notify.ContextMenuStrip.Show(Cursor.Position)
+                        End If
                     Case COptions.enuActionClickLeft.ShowWindow
                         tsmNotifyConfig_Click(m_Notify, New EventArgs)
                 End Select

@@ -57,7 +57,7 @@ Public Class frmProgram
             ' AddEstensionToProgram, so extensions already listed are skipped.
             Dim PgmName As String = Path.GetFileName(m_Form.txtProgramLink.Text)
             For Each ext As String In CafeIni.GetKeys("Associations")
-                Dim cafepgm As String = Path.GetFileName(CafeIni.ReadString("Associations", ext))
+                Dim cafepgm As String = Path.GetFileName(CafeIni("Associations", ext))
                 If cafepgm.ToLower = PgmName.ToLower Then
                     Me.AddEstensionToProgram(ext, m_Form.txtProgramLink.Text)
                 End If
@@ -115,7 +115,7 @@ Public Class frmProgram
             Dim PgmName As String = Path.GetFileName(m_Form.txtProgramLink.Text)
             ' Reads the "Alternative" section of cafe.ini instead of "Associations".
             For Each ext As String In CafeIni.GetKeys("Alternative")
-                Dim cafepgm As String = Path.GetFileName(CafeIni.ReadString("Alternative", ext))
+                Dim cafepgm As String = Path.GetFileName(CafeIni("Alternative", ext))
                 If cafepgm.ToLower = PgmName.ToLower Then
                     Me.AddEstensionToProgram(ext, m_Form.txtProgramLink.Text)
                 End If
@@ -324,9 +324,13 @@ Public Class frmProgram
             End With
 
             ' Protocol settings are applied on OK, after validation, using the final link text.
-            makeMailToChanges()
-            makeHttpChanges()
-            makeFtpChanges()
+            ' The protocol boxes are loaded only when their tab is shown; unloaded, they would
+            ' clear a protocol this link holds.
+            If m_bProtocolsLoaded Then
+                makeMailToChanges()
+                makeHttpChanges()
+                makeFtpChanges()
+            End If
 
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
@@ -595,6 +599,7 @@ Public Class frmProgram
                             chkFtpActive.Checked = (peldeVio.Data.Config.COptions.FTP = txtProgramLink.Text)
                             txtFtpCmd.Enabled = chkFtpActive.Checked
                             txtFtpCmd.Text = peldeVio.Data.Config.COptions.FTPCommand(txtProgramLink.Text)
+                            m_bProtocolsLoaded = True
                         Case Else
                             btnCancel.Enabled = True
                     End Select
@@ -825,8 +830,8 @@ Public Class frmProgram
             For iter As Integer = lisExtensions.Items.Count - 1 To 0 Step -1
                 If lisExtensions.GetSelected(iter) Then
                     Dim ext As String = lisExtensions.Items.Item(iter).ToString
-                    ProcessFileAssociation.DeAssociate(ext)
                     m_AssociationController.AssociatedProgram(ext) = ""
+                    ProcessFileAssociation.DeAssociate(ext)
                     lisExtensions.Items.RemoveAt(iter)
                 End If
             Next
@@ -842,12 +847,12 @@ Public Class frmProgram
         If lisExtensions.SelectedIndex > -1 Then
             ' With multiple selection, Text is the first selected item.
             Dim ext As String = lisExtensions.Text
-            ProcessFileAssociation.DeAssociate(ext)
             m_AssociationController.AssociatedProgram(ext) = ""
+            ProcessFileAssociation.DeAssociate(ext)
             lisExtensions.Items.RemoveAt(lisExtensions.SelectedIndex)
 
-            ' A double click moves the extension to the other section: it is unregistered and
-            ' cleared here, then stored and registered through the opposite controller.
+            ' A double click moves the extension to the other section: it is cleared and
+            ' unregistered here, then stored and registered through the opposite controller.
             Dim nextAssociationController As AssociationConstrollerState
             If m_AssociationController Is m_AssociationControllerPrimary Then
                 nextAssociationController = m_AssociationControllerAlternative
@@ -865,6 +870,8 @@ Public Class frmProgram
 #End Region
 
 #Region "Protocol Association"
+    Private m_bProtocolsLoaded As Boolean = False
+
     Private Sub chkMailToActive_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMailToActive.CheckedChanged
         Dim pgm As String = Me.txtProgramLink.Text
         Dim sAssociatedPgm As String = Data.Config.COptions.Mailto

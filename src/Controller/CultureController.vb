@@ -56,9 +56,8 @@ Namespace Controller
 				Globals.CreateDirIfNotExist("prisania\XDrive\it\")
 				Globals.CreateDirIfNotExist("prisania\XDrive\en\")
 
-				' Windows paths ignore case, so "EN" is the "en" folder created above. Only .ini
-				' files found there are swapped.
-				Dim Files() As String = System.IO.Directory.GetFiles("prisania\XDrive\EN\", "*.ini")
+				' The "en" folder created above. Only .ini files found there are swapped.
+				Dim Files() As String = System.IO.Directory.GetFiles("prisania\XDrive\en\", "*.ini")
 				For Each file As String In Files
 					Dim sFileName As String = Path.GetFileName(file).ToLower
 					' Any culture other than Italian is treated as English.

@@ -56,7 +56,9 @@ Namespace Controller
 
                 If File.Exists(m_FileName) Then
 
-                    Using xml As XmlTextReader = New XmlTextReader(m_FileName)
+                    ' Given a name, the reader takes it for an URI and turns "\" into "/", which under
+                    ' Mono names another file than File.Exists checked: the file is opened here.
+                    Using xml As XmlTextReader = New XmlTextReader(File.OpenRead(m_FileName))
                         Try
 
                             While xml.Read()

@@ -83,7 +83,7 @@ Namespace Controller
                 Dim value As Integer
 
                 Select Case item.HotKeyCode
-                    Case MenuHotKeyCode.A To MenuHotKeyCode.Z
+                    Case MenuHotKeyCode.KEY_A To MenuHotKeyCode.KEY_Z
                         value = &H41% + CInt(item.HotKeyCode)
                     Case MenuHotKeyCode.F1 To MenuHotKeyCode.F12
                         value = &H70% + (CInt(item.HotKeyCode) - CInt(MenuHotKeyCode.F1))

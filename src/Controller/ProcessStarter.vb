@@ -47,6 +47,9 @@ Namespace Controller
 
         Sub EntryOnLeaf(ByVal depth As Integer, ByVal itemLeaf As MenuLeaf) Implements IMenuExplorer.EntryOnLeaf
             If itemLeaf.LeafType <> MenuLeafType.Separator Then
+              ' An item that cannot start is logged, so the other items still run (and a start on
+              ' the worker thread does not end the program).
+              Try
                 If m_EventState = EventState.Start Then
                     If itemLeaf.AutorunMode = MenuAutorunMode.OnStartupAlways Then
                         ItemShell.Istance.Execute(itemLeaf, False, False, False)
@@ -61,6 +64,9 @@ Namespace Controller
                         ItemShell.Istance.Execute(itemLeaf, False, False, False)
                     End If
                 End If
+              Catch ex As Exception
+                Utility.Message.WriteError(ex)
+              End Try
             End If
         End Sub
 

@@ -7,13 +7,6 @@ Imports peldeVio.Utility
 
 Namespace Controller
     Public Class SubstController
-        Private Declare Function QueryDosDevice _
-            Lib "kernel32" _
-          Alias "QueryDosDeviceA" ( _
-            ByVal lpDeviceName As String, _
-            ByVal lpTargetPath As System.Text.StringBuilder, _
-            ByVal ucchMax As Integer) As Integer
-
         Private Shared oSubstDrives As List(Of String)
         Private Const REMOVE_DRIVE_BAT_FILE As String = "prisania\User\prisania_launcher\removeVirtualDrives.bat"
         Private Const MAKE_DRIVE_BAT_FILE As String = "prisania\User\prisania_launcher\VirtualDrives.bat"

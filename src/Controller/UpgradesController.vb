@@ -27,6 +27,12 @@ Public Class UpgradesController
         ' Only one check runs at a time. A second request only gets a notice.
         If m_IsUpgradePending = False Then
 
+            ' Set if a thread is already working: set here, before the thread starts, so that a
+            ' second request made meanwhile gets the notice
+            SyncLock m_UpgradePendingLock
+                m_IsUpgradePending = True
+            End SyncLock
+
             ' Set parameters as local variables
             m_MenuTree = MenuTree
             ' In manual mode the user is also told when no upgrades are found.
@@ -57,11 +63,6 @@ Public Class UpgradesController
     ''' </summary>
     Public Shared Sub thOnStart()
         Try
-
-            ' Set if a thread is already working
-            SyncLock m_UpgradePendingLock
-                m_IsUpgradePending = True
-            End SyncLock
 
             ' Start check
             Call thChekUpdate()

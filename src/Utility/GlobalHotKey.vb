@@ -60,18 +60,6 @@ Public Class GlobalHotKey
         GlobalDeleteAtom(hotKeyID)
     End Sub
 
-    ''' <summary>
-    ''' Declare statements set SetLastError, which is why Marshal.GetLastWin32Error gives a
-    ''' meaningful code above.
-    ''' </summary>
-    Private Declare Function RegisterHotKey Lib "user32" (ByVal hwnd As IntPtr, ByVal id As Integer, ByVal fsModifiers As Integer, ByVal vk As Integer) As Integer
-
-    Private Declare Function UnregisterHotKey Lib "user32" (ByVal hwnd As IntPtr, ByVal id As Integer) As Integer
-
-    Private Declare Function GlobalAddAtom Lib "kernel32" Alias "GlobalAddAtomA" (ByVal lpString As String) As Short
-
-    Private Declare Function GlobalDeleteAtom Lib "kernel32" (ByVal nAtom As Short) As Short
-
     Private Declare Function LoadLibrary Lib "kernel32" (ByVal lpFileName As String) As IntPtr
 End Class
 End Namespace

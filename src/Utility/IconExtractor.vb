@@ -144,21 +144,9 @@ Partial Public Class IconExtractor
         End Sub
     End Structure
 
-    <DllImport("user32", EntryPoint:="DestroyIcon", SetLastError:=True)> _
-    Public Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Integer
-    End Function
-
 #Region "'GetIcon Extraction'"
 
 #Region "'shell32.dll declarations'"
-    <DllImport("user32.dll", CallingConvention:=CallingConvention.Cdecl)> _
-    Private Shared Function GetIconInfo(ByVal hIcon As IntPtr, ByRef piconinfo As ICONINFO) As Boolean
-    End Function
-
-    <DllImport("gdi32.dll", SetLastError:=True)> _
-    Private Shared Function DeleteObject(ByVal hObject As IntPtr) As Boolean
-    End Function
-
     <StructLayout(LayoutKind.Sequential)> _
     Public Structure SHFILEINFO
         Public iconHandle As IntPtr
@@ -185,9 +173,6 @@ Partial Public Class IconExtractor
         SHGFI_LARGEICON = &H0
     End Enum
 
-    <DllImport("shell32", SetLastError:=True)> _
-    Public Shared Function SHGetFileInfo(ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
-    End Function
 #End Region
 
     Public Shared Function AssociatedIcon(ByVal applicationName As String, Optional ByVal largeIcon As Boolean = False) As IntPtr

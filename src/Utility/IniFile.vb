@@ -11,27 +11,13 @@ Namespace Utility
 
 		#Region " Externals "
 
-			Private Declare Auto Function GetPrivateProfileString Lib "kernel32.dll" ( _
-						 ByVal lpApplicationName As String, _
-						 ByVal lpKeyName As String, _
-						 ByVal lpDefault As String, _
-						 ByVal lpReturnedString As String, _
-						 ByVal nSize As Int32, _
-						 ByVal lpFileName As String) As Int32
-
-			Private Declare Auto Function WritePrivateProfileString Lib "kernel32.dll" ( _
-						 ByVal lpApplicationName As String, _
-						 ByVal lpKeyName As String, _
-						 ByVal lpString As String, _
-						 ByVal lpFileName As String) As Int32
-
 		#End Region
 
 		#Region " Constructors "
 
 			''' <summary>
-			''' The file need not exist yet; each call passes this path to the Win32 profile
-			''' functions, and a relative path is resolved by Windows, usually against the Windows
+			''' The file need not exist yet; each call passes this path to the profile functions
+			''' (stubs/PrivateProfile.vb), which resolve a relative path against the current
 			''' directory.
 			''' </summary>
 			Public Sub New(ByVal FileName As String)
@@ -118,13 +104,13 @@ Namespace Utility
 					End Try
 				End Get
 				Set(ByVal value As Date)
-					SetKey(sApplication, sKey, Format(value, "yyyy,MM,dd,HH,mm,ss"))
+					SetKey(sApplication, sKey, Strings.Format(value, "yyyy,MM,dd,HH,mm,ss"))
 				End Set
 			End Property
 
 			Public ReadOnly Property KeyDate(ByVal sApplication As String, ByVal sKey As String, ByVal dDefault As Date) As Date
 				Get
-					Dim sValue As String = GetKey(sApplication, sKey, Format(dDefault, "yyyy,MM,dd,HH,mm,ss"))
+					Dim sValue As String = GetKey(sApplication, sKey, Strings.Format(dDefault, "yyyy,MM,dd,HH,mm,ss"))
 					Try
 						Dim sVals() As String = Split(sValue, ",")
 						Return New Date(CInt(sVals(0)), CInt(sVals(1)), CInt(sVals(2)), CInt(sVals(3)), CInt(sVals(4)), CInt(sVals(5)))

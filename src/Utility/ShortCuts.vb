@@ -65,7 +65,7 @@ Namespace Utility
 				sLinkName &= ".lnk"
 			End If
 
-			Return Environment.GetFolderPath(nSpecialFolder) & "\" & sLinkName
+			Return Path.Combine(Environment.GetFolderPath(nSpecialFolder), sLinkName)
 		End Function
 	End Class
 End Namespace

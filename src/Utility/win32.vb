@@ -5,10 +5,6 @@ Public Class Win32
     ''' WindowFromPoint takes screen coordinates and returns IntPtr.Zero when no window is at the
     ''' point.
     ''' </summary>
-    <Runtime.InteropServices.DllImport("user32.dll",CharSet := System.Runtime.InteropServices.CharSet.Auto, EntryPoint:="WindowFromPoint", ExactSpelling:=True)> _
-Private Shared Function _WindowFromPoint(ByVal pt As POINTSTRUCT) As System.IntPtr
-End Function 'WindowFromPoint
-
     Public Shared Function [WindowFromPoint](ByVal x As Integer, ByVal y As Integer) As IntPtr
         Dim pt As New POINTSTRUCT(x, y)
         Return _WindowFromPoint(pt)

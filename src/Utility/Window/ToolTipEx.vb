@@ -144,6 +144,12 @@ Namespace Utility.Window
             ' A window that is not a Control passes the null check but shows nothing.
             Dim ctrl As System.Windows.Forms.Control = TryCast(win, System.Windows.Forms.Control)
 
+            ' Mono's ToolTip has none of the private members: there the public Show places it.
+            If Not ctrl Is Nothing AndAlso miSetTool Is Nothing Then
+                Show(text, ctrl, ctrl.PointToClient(location), duration)
+                Return
+            End If
+
             If Not ctrl Is Nothing Then
                 SetToolTip(ctrl, "")
                 SetTrackPosition(location.X, location.Y)

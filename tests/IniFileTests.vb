@@ -1,0 +1,134 @@
+Imports System.IO
+Imports peldeVio.Utility
+Imports peldeVio.Data.Config
+
+Public Class IniFileTests
+    Implements IDisposable
+
+    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "inifiletests-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(m_Dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(m_Dir, True)
+    End Sub
+
+    Private Function IniPath() As String
+        Return Path.Combine(m_Dir, "test.ini")
+    End Function
+
+    <Fact>
+    Public Sub DefaultIsReturnedOnlyWhenKeyIsAbsent()
+        Dim oIni As New IniFile(IniPath())
+        Assert.Equal("def", oIni("Option", "Missing", "def"))
+        Assert.False(File.Exists(IniPath()))
+
+        oIni("Option", "Empty") = ""
+        Assert.Equal("", oIni("Option", "Empty", "def"))
+    End Sub
+
+    <Fact>
+    Public Sub WrittenTextReadsBackInANewInstanceWithoutRegardToCase()
+        Dim oIni As New IniFile(IniPath())
+        oIni("Global.Resources", "MSG_Hello") = "Perché così, Grüße"
+        oIni("Option", "Culture") = "it"
+        oIni("Global.Resources", "MSG_Hello") = "Perché no"
+
+        Dim oOther As New IniFile(IniPath())
+        Assert.Equal("Perché no", oOther("GLOBAL.resources", "msg_hello"))
+        Assert.Equal("it", oOther("Option", "Culture"))
+    End Sub
+
+    <Fact>
+    Public Sub TypedKeysReadBackWhatTheyWrite()
+        Dim oIni As New IniFile(IniPath())
+        oIni.KeyBool("Option", "ActiveMRU") = True
+        oIni.KeyInt("Option", "MRUNumber") = 7
+        oIni.KeyDate("Option", "LastCheck") = New Date(2011, 3, 4, 5, 6, 7)
+        oIni("Option", "BadDate") = "2011,13"
+
+        Assert.True(oIni.KeyBool("Option", "ActiveMRU"))
+        Assert.False(oIni.KeyBool("Option", "Missing"))
+        Assert.True(oIni.KeyBool("Option", "Missing", True))
+        Assert.Equal(7, oIni.KeyInt("Option", "MRUNumber"))
+        Assert.Equal(5, oIni.KeyInt("Option", "Missing", 5))
+        Assert.Equal(New Date(2011, 3, 4, 5, 6, 7), oIni.KeyDate("Option", "LastCheck"))
+        Assert.Equal(New Date(2010, 1, 2, 3, 4, 5), oIni.KeyDate("Option", "Missing", New Date(2010, 1, 2, 3, 4, 5)))
+        Assert.Equal(Date.MinValue, oIni.KeyDate("Option", "BadDate"))
+    End Sub
+
+    <Fact>
+    Public Sub KeyExWritesTheDefaultBackForAMissingKey()
+        Dim oIni As New IniFile(IniPath())
+        Assert.Equal("3", oIni.KeyEx("Option", "AutomaticSearchMinCharacter", "3"))
+        Assert.Equal("3", oIni("Option", "AutomaticSearchMinCharacter", "x"))
+    End Sub
+
+    <Fact>
+    Public Sub GetKeysListsTheKeysOfAHandWrittenSection()
+        File.WriteAllText(IniPath(), "[Version]" & vbCrLf & "Ini Locale=it" & vbCrLf & vbCrLf & _
+            "[mainform]" & vbCrLf & "; comment" & vbCrLf & " btnOk.Text = Ok " & vbCrLf & "$MainForm.Text=""Menu """ & vbCrLf)
+        Dim oIni As New IniFile(IniPath())
+
+        Assert.Equal(New String() {"btnOk.Text", "$MainForm.Text"}, oIni.GetKeys("MainForm").ToArray())
+        Assert.Equal("Ok", oIni("MainForm", "btnOk.Text"))
+        Assert.Equal("Menu ", oIni("MainForm", "$MainForm.Text"))
+        Assert.Empty(oIni.GetKeys("Missing"))
+    End Sub
+
+    <Fact>
+    Public Sub LongValuesAreCutToTheBuffer()
+        Dim oIni As New IniFile(IniPath())
+        oIni("Option", "Long") = New String("x"c, 300)
+        Assert.Equal(254, oIni("Option", "Long").Length)
+    End Sub
+
+    <Fact>
+    Public Sub RemoveKeyDeletesOnlyThatKey()
+        Dim oIni As New IniFile(IniPath())
+        oIni("Associations", "txt") = "notepad.exe"
+        oIni("Associations", "pdf") = "reader.exe"
+        oIni.RemoveKey("Associations", "TXT")
+
+        Assert.Equal("gone", oIni("Associations", "txt", "gone"))
+        Assert.Equal(New String() {"pdf"}, oIni.GetKeys("Associations").ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub RemoveApplicationDeletesTheWholeSectionOnly()
+        Dim oIni As New IniFile(IniPath())
+        oIni("Subst Drives", "X") = "prisania\Documents"
+        oIni("Subst Drives", "Y") = "prisania\Music"
+        oIni("Subst Option", "LeaveDrivesOnExit") = "No"
+        oIni.RemoveApplication("subst drives")
+
+        Assert.Empty(oIni.GetKeys("Subst Drives"))
+        Assert.Equal("No", oIni("Subst Option", "LeaveDrivesOnExit"))
+        oIni("Subst Drives", "Z") = "prisania\Video"
+        Assert.Equal(New String() {"Z"}, oIni.GetKeys("Subst Drives").ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub COptionsReadsPrisaNiaIniInTheCurrentDirectory()
+        File.WriteAllText(Path.Combine(m_Dir, "prisania\User\prisania_launcher\prisaNia.ini"), _
+            "[Option]" & vbCrLf & "Opacity=80" & vbCrLf & "mrunumber=9" & vbCrLf & "ActiveHotKey=yes" & vbCrLf & _
+            "[Globalization]" & vbCrLf & "Culture=it" & vbCrLf & _
+            "[Subst Drives]" & vbCrLf & "X=prisania\Documents" & vbCrLf & "Y=prisania\Music" & vbCrLf)
+        Dim sOldDir As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = m_Dir
+        Try
+            Assert.Equal(0.8, COptions.Opacity)
+            Assert.Equal(9, COptions.MRUNumber)
+            Assert.Equal(5, COptions.BackupNumber)
+            Assert.True(COptions.ActiveHotKey)
+            Assert.Equal("it", COptions.Culture)
+            Assert.Equal(New String() {"X", "Y"}, COptions.SubstDrives.ToArray())
+            Assert.Equal("prisania\Music", COptions.SubstPath("Y:\"))
+        Finally
+            Environment.CurrentDirectory = sOldDir
+        End Try
+    End Sub
+
+End Class
