@@ -227,11 +227,11 @@ Public Class frmFilesList
                 AddFile(sConfigIT, True)
             End If
         Else
-            If oMenuItem.Link.StartsWith(String.Concat("prisania", IO.Path.DirectorySeparatorChar, "Bin", IO.Path.DirectorySeparatorChar), StringComparison.CurrentCultureIgnoreCase) Then
+            If oMenuItem.Link.StartsWith("prisania\Bin\", StringComparison.CurrentCultureIgnoreCase) Then
                 'serve per determinare il nome dell'applicazione che andrà
                 'a ricercare gli eventuali doc ed aiuti posti da altri
                 '-----------------------------------------------------------
-                m_CurrentAppName = oMenuItem.Link.Split(IO.Path.DirectorySeparatorChar)(2)
+                m_CurrentAppName = oMenuItem.Link.Split("\"c)(2)
             Else
                 Throw New ApplicationException("Unable to process this portable")
             End If
@@ -273,7 +273,7 @@ Public Class frmFilesList
                 sConfig = My.Computer.FileSystem.ReadAllText(sXFileConfigFile).ToLower
             End If
             For Each sFolder As String In IO.Directory.GetDirectories( _
-                String.Concat("prisania", IO.Path.DirectorySeparatorChar, "Lib", IO.Path.DirectorySeparatorChar))
+                "prisania\Lib\")
                 ' A Lib folder starts checked only if the lowered config text holds
                 ' "$lib$\<folder>". Example: prisania\Lib\Java is checked when the config
                 ' contains "$lib$\java".
@@ -549,7 +549,7 @@ Public Class frmFilesList
     Private Sub AddFile(ByVal sNomFile As String, ByVal defaultChecked As Boolean)
         If Not IO.File.Exists(sNomFile) Then Exit Sub
         sNomFile = AbsoluteToRelative(sNomFile)
-        Dim sStruct As String() = sNomFile.Split(IO.Path.DirectorySeparatorChar)
+        Dim sStruct As String() = sNomFile.Split("\"c)
         Dim NewNode As TreeNode = treeZipFiles.Nodes(0)
         'Items(nPos) è il nome del file
         'il path comprende un folder ROOT che viene ignorato
@@ -573,7 +573,7 @@ Public Class frmFilesList
 
     Private Sub AddFolder(ByVal sNomFile As String, ByVal defaultChecked As Boolean)
         sNomFile = AbsoluteToRelative(sNomFile)
-        Dim sStruct As String() = sNomFile.Split(IO.Path.DirectorySeparatorChar)
+        Dim sStruct As String() = sNomFile.Split("\"c)
         Dim NewNode As TreeNode = treeZipFiles.Nodes(0)
         'Items(nPos) è il nome del file
         'il path comprende un folder ROOT che viene ignorato
@@ -761,6 +761,13 @@ Public Class frmFilesList
         If Directory.Exists(sFolder) Then
             For Each File As String In My.Computer.FileSystem.GetFiles(sFolder, _
                 FileIO.SearchOption.SearchAllSubDirectories, "*.*")
+                AddFile(File, defaultChecked)
+            Next
+        End If
+        ' Under Mono a relative path with backslashes is the name of one file in the suite folder:
+        ' the files of the folder are the names that start with it.
+        If IO.Path.DirectorySeparatorChar <> "\"c Then
+            For Each File As String In Directory.GetFiles(CurrentDir, sFolder.Replace(IO.Path.DirectorySeparatorChar, "\"c) & "\*")
                 AddFile(File, defaultChecked)
             Next
         End If

@@ -195,6 +195,8 @@ Partial Public Class frmMain
 
         If Not e.Cancel Then
             SaveLayout()
+            ' Mono's Application.Exit raises FormClosing but not FormClosed.
+            If e.CloseReason = CloseReason.ApplicationExitCall AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then frmMain_FormClosed(Me, New FormClosedEventArgs(e.CloseReason))
         End If
     End Sub
 

@@ -334,7 +334,7 @@ Partial Public Class frmMain
                 ChangesMediator.Istance().NodesSorted(Me, m_Form.m_TwController.SelectedMenuNode)
                 oTnNode = Nothing
             Catch ex As Exception
-                MsgBoxError("ConcreteCategoryProcessor:SortCategories Error!", ex)
+                Message.MsgBoxError("ConcreteCategoryProcessor:SortCategories Error!", ex)
             End Try
         End Sub
 
@@ -364,7 +364,7 @@ Partial Public Class frmMain
                 End Select
                 m_Form.Refresh()
             Catch ex As Exception
-                MsgBoxError(String.Format(MyResources.MSG_UNABLE_TO_INSTALL_APPLICATION, ItemHintName), ex)
+                Message.MsgBoxError(String.Format(MyResources.MSG_UNABLE_TO_INSTALL_APPLICATION, ItemHintName), ex)
             End Try
         End Sub
 

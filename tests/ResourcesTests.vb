@@ -11,12 +11,12 @@ Public Class ResourcesTests
 
     Private ReadOnly m_OldDir As String = Directory.GetCurrentDirectory()
     Private ReadOnly m_OldCurrentDir As String = Globals.CurrentDir
+    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "peldeVio-res-" & Guid.NewGuid.ToString("N"))
 
     Public Sub New()
-        Dim sDir As String = Path.Combine(Path.GetTempPath(), "peldeVio-res-" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(sDir)
-        Directory.SetCurrentDirectory(sDir)
-        Globals.CurrentDir = sDir
+        Directory.CreateDirectory(m_Dir)
+        Directory.SetCurrentDirectory(m_Dir)
+        Globals.CurrentDir = m_Dir
         Globals.InitializeEnvironment()
     End Sub
 
@@ -24,23 +24,20 @@ Public Class ResourcesTests
         ResourceManagerLite.CurrentLanguageFile = ""
         Directory.SetCurrentDirectory(m_OldDir)
         Globals.CurrentDir = m_OldCurrentDir
+        Directory.Delete(m_Dir, True)
     End Sub
-
-    Private Shared Function Find(Of T As Control)(ByVal f As Control, ByVal name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
 
     <Fact>
     Public Sub AFormGetsTheImageOfItsResx()
         Using f As New frmAboutAuthor()
-            Assert.NotNull(Find(Of PictureBox)(f, "LogoPictureBox").Image)
+            Assert.NotNull(f.LogoPictureBox.Image)
         End Using
     End Sub
 
     <Fact>
     Public Sub AnImageStreamHoldsTheImagesTheDesignerNames()
         Using f As New frmProgram()
-            Dim oImages As ImageList = Find(Of TabControl)(f, "TabProperty").ImageList
+            Dim oImages As ImageList = f.TabProperty.ImageList
             Assert.Equal(5, oImages.Images.Count)
             Assert.Equal("IMG_TAB_PROTOCOL.png", oImages.Images.Keys(4))
         End Using
@@ -49,9 +46,9 @@ Public Class ResourcesTests
     <Fact>
     Public Sub TheListsHaveOneTextPerValueOfTheirEnums()
         Using f As New frmGroupProgram()
-            Assert.Equal([Enum].GetValues(GetType(MenuAutorunMode)).Length, Find(Of ComboBox)(f, "cmbProgramAutorunMode").Items.Count)
-            Assert.Equal([Enum].GetValues(GetType(FormWindowState)).Length, Find(Of ComboBox)(f, "cmbProgramWindowState").Items.Count)
-            Assert.Equal([Enum].GetValues(GetType(MenuActionOnExe)).Length, Find(Of ComboBox)(f, "cmbProgramActionOnExe").Items.Count)
+            Assert.Equal([Enum].GetValues(GetType(MenuAutorunMode)).Length, f.cmbProgramAutorunMode.Items.Count)
+            Assert.Equal([Enum].GetValues(GetType(FormWindowState)).Length, f.cmbProgramWindowState.Items.Count)
+            Assert.Equal([Enum].GetValues(GetType(MenuActionOnExe)).Length, f.cmbProgramActionOnExe.Items.Count)
         End Using
     End Sub
 
@@ -70,6 +67,16 @@ Public Class ResourcesTests
 
         ResourceManagerLite.CurrentLanguageFile = "prisania\User\prisania_launcher\Lang\prisaNia.yy.ini"
         Assert.Equal("Unable to load the menu.", MyResources.MSG_LOAD_ERROR)
+    End Sub
+
+    <Fact>
+    Public Sub TheDefaultLanguageFileGetsEveryText()
+        ResourceManagerLite.CreateDefaultINI = True
+        ResourceManagerLite.CreateDefaultINI = False
+
+        Dim oDefault As New IniFile("prisania\User\prisania_launcher\Lang\prisaNia.Default.ini")
+        Assert.Equal(GetType(MyResources).GetProperties().Length, oDefault.GetKeys("Global.Resources").Count)
+        Assert.Equal("peldeVio\§Programs: {0}\§Free space: {1}%", oDefault("Global.Resources", "DES_NOTIFY_ICON"))
     End Sub
 
 End Class

@@ -27,12 +27,6 @@ Public Class UpgradesController
         ' Only one check runs at a time. A second request only gets a notice.
         If m_IsUpgradePending = False Then
 
-            ' Set if a thread is already working: set here, before the thread starts, so that a
-            ' second request made meanwhile gets the notice
-            SyncLock m_UpgradePendingLock
-                m_IsUpgradePending = True
-            End SyncLock
-
             ' Set parameters as local variables
             m_MenuTree = MenuTree
             ' In manual mode the user is also told when no upgrades are found.
@@ -63,6 +57,11 @@ Public Class UpgradesController
     ''' </summary>
     Public Shared Sub thOnStart()
         Try
+
+            ' Set if a thread is already working
+            SyncLock m_UpgradePendingLock
+                m_IsUpgradePending = True
+            End SyncLock
 
             ' Start check
             Call thChekUpdate()
@@ -197,7 +196,9 @@ Public Class UpgradesController
             ' These relative paths resolve against the current working directory.
             If File.Exists("prisania\User\prisania_launcher\update.xml") Then
 
-                Using xmlRtd As New XmlTextReader("prisania\User\prisania_launcher\update.xml")
+                ' Given a name, the reader takes it for an URI and turns "\" into "/", which under
+                ' Mono names another file than File.Exists checked: the file is opened here.
+                Using xmlRtd As New XmlTextReader(File.OpenRead("prisania\User\prisania_launcher\update.xml"))
                     ' External DTDs and entities named in the downloaded file are not resolved,
                     ' because no resolver is set.
                     xmlRtd.XmlResolver = Nothing

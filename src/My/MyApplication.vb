@@ -70,7 +70,7 @@ Namespace My
         End Sub
 
         Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
-            MsgBoxError(e.Exception)
+            Message.MsgBoxError(e.Exception)
             e.ExitApplication = True
 
             ElevatedOperations.Terminate()

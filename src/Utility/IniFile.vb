@@ -104,13 +104,13 @@ Namespace Utility
 					End Try
 				End Get
 				Set(ByVal value As Date)
-					SetKey(sApplication, sKey, Strings.Format(value, "yyyy,MM,dd,HH,mm,ss"))
+					SetKey(sApplication, sKey, Format(value, "yyyy,MM,dd,HH,mm,ss"))
 				End Set
 			End Property
 
 			Public ReadOnly Property KeyDate(ByVal sApplication As String, ByVal sKey As String, ByVal dDefault As Date) As Date
 				Get
-					Dim sValue As String = GetKey(sApplication, sKey, Strings.Format(dDefault, "yyyy,MM,dd,HH,mm,ss"))
+					Dim sValue As String = GetKey(sApplication, sKey, Format(dDefault, "yyyy,MM,dd,HH,mm,ss"))
 					Try
 						Dim sVals() As String = Split(sValue, ",")
 						Return New Date(CInt(sVals(0)), CInt(sVals(1)), CInt(sVals(2)), CInt(sVals(3)), CInt(sVals(4)), CInt(sVals(5)))

@@ -46,12 +46,12 @@ Namespace Utility
 					Try
 						SetProperty(oobj, infos(1), oIniFile(f.Name, key))
 					Catch e As Exception
-						WriteLineLog(String.Format("Resources: Unable to set '{0}' = '{1}' on form: '{2}'", key, oIniFile(f.Name, key), f.Name))
+						Message.WriteLineLog(String.Format("Resources: Unable to set '{0}' = '{1}' on form: '{2}'", key, oIniFile(f.Name, key), f.Name))
 					End Try
 				ElseIf infos(0) = "$" & f.Name Then
 					f.Text = oIniFile(f.Name, key)
 				Else
-					WriteLineLog(String.Format("Resources: Object '{0}.{1}' not found", f.Name, key))
+					Message.WriteLineLog(String.Format("Resources: Object '{0}.{1}' not found", f.Name, key))
 				End If
 			Next
 		End Sub

@@ -60,7 +60,7 @@ Namespace Utility
 				Process.Start(processInfo)
 				Return True
 			Catch ex As Exception
-				WriteError(ex)
+				Message.WriteError(ex)
 				Return False
 			End Try
 		End Function
@@ -76,9 +76,13 @@ Namespace Utility
 			name = Path.GetFileNameWithoutExtension(name).ToLower
 
 			For Each clsProcess As Process In Process.GetProcesses()
-				If name = clsProcess.ProcessName.ToLower Then
-					Return True
-				End If
+				Try
+					If name = clsProcess.ProcessName.ToLower Then
+						Return True
+					End If
+				Catch ex As InvalidOperationException
+					' The process ended after the list was taken.
+				End Try
 			Next
 			Return False
 		End Function
