@@ -336,10 +336,13 @@ Partial Public Class frmMain
                     Dim sPath = Path.GetDirectoryName(oFrm.FileName)
 
                     If Globals.Message.ConfirmYesNo(String.Format(MyResources.MSG_WARNING_COPY_FOLDER, sPath), "MSG_WARNING_COPY_FOLDER", Me.tsmInstallSoftware.Text, eSysIcons.Question) Then
-                        If oFrm.optCopyFolder.Checked Then
-                            My.Computer.FileSystem.CopyDirectory(sPath, "prisania\Bin\" & oFrm.txtFolderName.Text, True)
-                        Else
-                            My.Computer.FileSystem.MoveDirectory(sPath, "prisania\Bin\" & oFrm.txtFolderName.Text, True)
+                        ' File by file, under the same "prisania\Bin\<folder>\..." names as the link: under
+                        ' Mono such a name is one file in the suite folder, not a path in a copied folder.
+                        For Each sFile As String In My.Computer.FileSystem.GetFiles(sPath, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
+                            My.Computer.FileSystem.CopyFile(sFile, "prisania\Bin\" & oFrm.txtFolderName.Text & "\" & sFile.Substring(sPath.Length + 1).Replace(Path.DirectorySeparatorChar, "\"c), True)
+                        Next
+                        If Not oFrm.optCopyFolder.Checked Then
+                            My.Computer.FileSystem.DeleteDirectory(sPath, FileIO.DeleteDirectoryOption.DeleteAllContents)
                         End If
 
                     Else

@@ -154,7 +154,11 @@ Namespace Utility.Window
         Private Sub DataGridViewEx_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles Me.RowPostPaint
             If m_GridValues(e.RowIndex).Header <> "" Then
                 Try
-                    Dim BrushFront As New SolidBrush(e.InheritedRowStyle.BackColor)
+                    ' Mono passes RowsDefaultCellStyle as it is, without the font and colours the
+                    ' grid's DefaultCellStyle gives: that one is read then.
+                    Dim RowStyle As DataGridViewCellStyle = e.InheritedRowStyle
+                    If RowStyle.Font Is Nothing Then RowStyle = DefaultCellStyle
+                    Dim BrushFront As New SolidBrush(RowStyle.BackColor)
                     Dim RectAround As Rectangle = e.RowBounds
                     Select Case BorderStyle
                         Case System.Windows.Forms.BorderStyle.FixedSingle
@@ -169,7 +173,7 @@ Namespace Utility.Window
                     ' header row shows only its text and line.
                     e.Graphics.FillRectangle(BrushFront, RectAround)
 
-                    Dim FolderFont As New System.Drawing.Font(e.InheritedRowStyle.Font, FontStyle.Bold)
+                    Dim FolderFont As New System.Drawing.Font(RowStyle.Font, FontStyle.Bold)
                     If String.IsNullOrEmpty(m_GroupHeader) Then
                         ' Text sits 20 px below the row top, which is well inside the 50 px height
                         ' set for header rows.
@@ -191,8 +195,8 @@ Namespace Utility.Window
 
                     BrushFront.Dispose()
                     ' The fill also covers the row header, so it is redrawn here without the
-                    ' selection background.
-                    e.PaintHeader(False)
+                    ' selection background. Mono would paint a hidden one too.
+                    If RowHeadersVisible Then e.PaintHeader(False)
                 Catch ex As Exception
                     ' Drawing errors are only written to the console, and the row may be left
                     ' partly drawn.

@@ -144,9 +144,11 @@ Namespace Utility.Window
             ' A window that is not a Control passes the null check but shows nothing.
             Dim ctrl As System.Windows.Forms.Control = TryCast(win, System.Windows.Forms.Control)
 
-            ' Mono's ToolTip has none of the private members: there the public Show places it.
+            ' Mono's ToolTip has none of the private members (and its Show refuses a control
+            ' outside a Form, such as a ContextMenuStrip): there the text becomes the control's
+            ' ordinary tooltip.
             If Not ctrl Is Nothing AndAlso miSetTool Is Nothing Then
-                Show(text, ctrl, ctrl.PointToClient(location), duration)
+                SetToolTip(ctrl, text)
                 Return
             End If
 
