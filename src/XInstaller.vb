@@ -142,14 +142,16 @@ Public Class XInstaller
 
     ''' <summary>
     ''' Start, one Next per zip entry, then Stop with the installed programs, or Abort with the
-    ''' error. Nothing is copied when the package holds no program. Every installed program is also
-    ''' announced through ChangesMediator.ProgramInstalled.
+    ''' error. Nothing is copied when the package holds no program. After Stop every installed
+    ''' program is announced through ChangesMediator.ProgramInstalled; an error of a listener there
+    ''' is not one of the install.
     ''' </summary>
     Public Shared Sub Install(ByVal sPackageFileName As String)
         Dim sPackageName As String = Path.GetFileName(sPackageFileName)
+        Dim oStop As EventArgsStop
         Try
             Using oZip As New ZipFile(sPackageFileName)
-                Dim oStop As EventArgsStop = ReadPackage(oZip, sPackageName)
+                oStop = ReadPackage(oZip, sPackageName)
 
                 RaiseEvent Notify(New EventArgsStart(CInt(oZip.Count)))
                 For Each oEntry As ZipEntry In oZip
@@ -161,14 +163,16 @@ Public Class XInstaller
                 Next
 
                 RaiseEvent Notify(oStop)
-                For Each oItem As Data.Mnu.MenuItem In oStop.SoftwareList
-                    ChangesMediator.Istance().ProgramInstalled(Nothing, oItem.Text)
-                Next
             End Using
 
         Catch ex As Exception
             RaiseEvent Notify(New EventArgsAbort(ex, sPackageName))
+            Return
         End Try
+
+        For Each oItem As Data.Mnu.MenuItem In oStop.SoftwareList
+            ChangesMediator.Istance().ProgramInstalled(Nothing, oItem.Text)
+        Next
     End Sub
 
     ''' <summary>
@@ -258,8 +262,9 @@ Public Class XInstaller
         If oDescription IsNot Nothing Then
             Dim sTempFile As String = Globals.GetTempFile()
             ExtractEntry(oZip, oDescription, sTempFile)
+            Dim sDescription As String = File.ReadAllText(sTempFile)
             For Each oItem As Data.Mnu.MenuItem In oStop.SoftwareList
-                oItem.Description = File.ReadAllText(sTempFile)
+                oItem.Description = sDescription
             Next
         End If
         Return oStop

@@ -23,10 +23,10 @@ Namespace Utility
 
         Public Shared Function IsValidPath(ByVal path As String) As Boolean
             ' Needs "X:" or "\" then "\" or "\name" segments. "C:\" and "C:\a\b.txt" match,
-            ' "C:\a\" does not. Where "/" separates folders (Mono on Linux) the path is checked as one
-            ' on a drive: "/home/a/b.txt" as "C:\home\a\b.txt".
+            ' "C:\a\" does not. Where "/" separates folders (Mono on Linux) a path from the root is
+            ' checked as one on a drive: "/home/a/b.txt" as "C:\home\a\b.txt".
             Dim osObjectPattern As New Regex("^(([a-zA-Z]\:)|(\\))(\\{1}|((\\{1})[^\\]([^/:*?<>""|]*))+)$")
-            If IO.Path.DirectorySeparatorChar = "/"c Then path = "C:" & path.Replace("/"c, "\"c)
+            If IO.Path.DirectorySeparatorChar = "/"c AndAlso path.StartsWith("/") Then path = "C:" & path.Replace("/"c, "\"c)
 
             Return osObjectPattern.IsMatch(path)
         End Function
