@@ -96,7 +96,7 @@ Partial Public Class frmMain
 
         Private Sub grdSearchResult_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
             If e.RowIndex > -1 Then
-                m_Form.ExecuteItem(m_Form.grdSearchResult.Rows(e.RowIndex).Tag, False)
+                m_Form.ExecuteItem(CType(m_Form.grdSearchResult.Rows(e.RowIndex).Tag, MenuItem), False)
             End If
         End Sub
 
@@ -312,6 +312,8 @@ Partial Public Class frmMain
                 m_Form.panStatList.Visible = False
                 Return
             End If
+            ' Any other item of the strip (its overflow button) changes nothing.
+            If Array.IndexOf(New ToolStripItem() {m_Form.tsbAssociation, m_Form.tsbProtocols, m_Form.tsbHotKeys, m_Form.tsbShortCut, m_Form.tsbAsAdmin}, e.ClickedItem) < 0 Then Return
 
             Dim oRoot As MenuComponent = m_Form.Provider.GetMenu()
             Dim oCategories As Dictionary(Of MenuLeaf, String) = LeafCategories.GetList(oRoot)
