@@ -63,6 +63,8 @@ Public Class TreeTests
         End If
         Globals.InitializeEnvironment()
         File.WriteAllText(MENU_FILE, sMenuXml)
+        ' No test reaches the update server that the settings name by default.
+        peldeVio.Data.Config.COptions.AutoWebCheck = False
         Dim oMain As frmMain = Global.peldeVio.My.MyProject.Forms.frmMain
         oMain.Show()
         Return oMain

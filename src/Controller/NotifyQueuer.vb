@@ -24,6 +24,12 @@ Public Class NotifyQueuer
     Private Delegate Sub Notify_Callback(ByVal nw As NotifyWindow)
 
     Public Shared Sub ShowUI()
+        ' Mono's X11 driver hangs when a second thread runs a message loop (a tree scroll waits for
+        ' an event that the other loop takes), so there the form is shown on the calling UI thread.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            m_UI.Show()
+            Return
+        End If
         'Show the Form
         Dim thUI As New Thread(AddressOf ShowForm)
         thUI.Name = "UI"

@@ -34,7 +34,7 @@ Namespace Utility.Window
 
         Public Sub New(ByVal title As String, ByVal text As String)
             m_Title = title
-            m_Text = text
+            m_Text = Message.ExpandCtrlChars(text)
             TitleFont = Font
             FormBorderStyle = FormBorderStyle.None
             StartPosition = FormStartPosition.Manual
