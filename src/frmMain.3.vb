@@ -251,6 +251,39 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono answers the ShortcutKeys of a context menu item only when they were set before the
+    ''' item joined its menu, and the designer sets them after. Here the focused control's own
+    ''' ContextMenuStrip answers them, as on Windows.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As Keys) As Boolean
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            Dim oControl As Control = Control.FromHandle(msg.HWnd)
+            If oControl IsNot Nothing AndAlso oControl.ContextMenuStrip IsNot Nothing Then
+                Dim tsmItem As ToolStripMenuItem = ShortcutItem(oControl.ContextMenuStrip.Items, keyData)
+                If tsmItem IsNot Nothing Then
+                    tsmItem.PerformClick()
+                    Return True
+                End If
+            End If
+        End If
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
+    ''' <summary>
+    ''' The enabled item of oItems, or of their enabled sub menus, whose ShortcutKeys are keyData.
+    ''' </summary>
+    Private Shared Function ShortcutItem(ByVal oItems As ToolStripItemCollection, ByVal keyData As Keys) As ToolStripMenuItem
+        For Each oItem As ToolStripItem In oItems
+            Dim tsmItem As ToolStripMenuItem = TryCast(oItem, ToolStripMenuItem)
+            If tsmItem Is Nothing OrElse Not tsmItem.Enabled Then Continue For
+            If tsmItem.ShortcutKeys = keyData Then Return tsmItem
+            tsmItem = ShortcutItem(tsmItem.DropDownItems, keyData)
+            If tsmItem IsNot Nothing Then Return tsmItem
+        Next
+        Return Nothing
+    End Function
+
     Private Sub frmMain_ResizeBegin(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.ResizeBegin
         bResizing = True
     End Sub

@@ -210,6 +210,19 @@ Public Class TreeTests
     End Sub
 
     <Fact>
+    Public Sub DelKeyOnTheTreeRunsItsMenuDelete()
+        Dim oCat As TreeNode = AddCategory(Root(), "KeyDel")
+        Dim oSep As Object = Run(m_Tw, "CreateSeparator")
+        Run(m_Tw, "AddNode", oCat, oSep)
+        m_Tree.SelectedNode = CType(oSep, TreeNode)
+
+        Dim msg As System.Windows.Forms.Message = System.Windows.Forms.Message.Create(m_Tree.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)
+        m_Tree.PreProcessMessage(msg)
+
+        Assert.Empty(oCat.Nodes)
+    End Sub
+
+    <Fact>
     Public Sub DropPointPicksBeforeUnderOrAfterTheNode()
         m_Form.TabControl1.SelectedTab = m_Form.TabPageList
         Dim oNode As TreeNode = m_Tree.Nodes(1)
