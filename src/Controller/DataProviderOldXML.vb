@@ -158,7 +158,7 @@ Namespace Controller
             Try
                 ' Runs before the new timestamped copy and even when ActiveBackup is off, so daily
                 ' copies come only from earlier timestamped backups. If the backup folder is
-                ' missing, GetFiles throws there and the outer Catch ends the method silently with
+                ' missing, GetBackupFiles throws there and the outer Catch ends the method silently with
                 ' no copy at all.
                 MakeDailyBackup()
 
@@ -179,7 +179,7 @@ Namespace Controller
                     Dim maxBackupFile As Integer = COptions.BackupNumber
                     Dim arrList As New ArrayList
 
-                    For Each fileFound As String In Directory.GetFiles("prisania\Backups\prisania_launcher\", "prisaNiaLauncher_*.bck", SearchOption.TopDirectoryOnly)
+                    For Each fileFound As String In GetBackupFiles("prisaNiaLauncher_*.bck")
                         arrList.Add(fileFound)
                     Next
                     arrList.Sort()
@@ -203,8 +203,8 @@ Namespace Controller
 
         Public Sub ClearBackUp() Implements IDataProvider.ClearBackUp
             ' Deletes only timestamped backups; Daily_ files stay. A failed delete is ignored, but
-            ' a missing folder makes GetFiles throw to the caller.
-            For Each fileFound As String In Directory.GetFiles("prisania\Backups\prisania_launcher\", "prisaNiaLauncher_*.bck", SearchOption.TopDirectoryOnly)
+            ' a missing folder makes GetBackupFiles throw to the caller.
+            For Each fileFound As String In GetBackupFiles("prisaNiaLauncher_*.bck")
                 Try
                     File.Delete(fileFound)
                 Catch ex As Exception
@@ -747,6 +747,18 @@ Namespace Controller
 
         End Sub
 
+        ''' <summary>
+        ''' The backup files that match the pattern, named as the code names them. Under Mono "\"
+        ''' separates nothing, and the backups are files named "prisania\Backups\prisania_launcher\..."
+        ''' in the current folder.
+        ''' </summary>
+        Private Shared Function GetBackupFiles(ByVal sPattern As String) As String()
+            If Path.DirectorySeparatorChar = "\"c Then
+                Return Directory.GetFiles("prisania\Backups\prisania_launcher\", sPattern, SearchOption.TopDirectoryOnly)
+            End If
+            Return Array.ConvertAll(Directory.GetFiles(".", "prisania\Backups\prisania_launcher\" & sPattern), AddressOf Path.GetFileName)
+        End Function
+
         Private Function EscapeXML(ByVal value As String) As String
             ' & must be replaced first, or the & inside the entities added later would be escaped
             ' again, turning "<" into "&amp;lt;" instead of "&lt;".
@@ -756,7 +768,7 @@ Namespace Controller
         Private Sub MakeDailyBackup()
             Dim source As New ArrayList
 
-            For Each fileFound As String In Directory.GetFiles("prisania\Backups\prisania_launcher\", "prisaNiaLauncher_*.bck", SearchOption.TopDirectoryOnly)
+            For Each fileFound As String In GetBackupFiles("prisaNiaLauncher_*.bck")
                 source.Add(fileFound)
             Next
             ' Adds a name built from Date.MaxValue, which sorts after every real timestamp. The
@@ -795,7 +807,7 @@ Namespace Controller
                             'Giorno diverse da Oggi
 
                             'Backup giorno
-                            Dim dailyFileName As String = String.Format("{0}\Daily_{1}.bck", "prisania\Backups\prisania_launcher\", lastData)
+                            Dim dailyFileName As String = String.Format("{0}Daily_{1}.bck", "prisania\Backups\prisania_launcher\", lastData)
 
                             If Not File.Exists(dailyFileName) Then
                                 Try
@@ -816,7 +828,7 @@ Namespace Controller
 
             source.Clear()
 
-            For Each fileFound As String In Directory.GetFiles("prisania\Backups\prisania_launcher\", "Daily_*.bck", SearchOption.TopDirectoryOnly)
+            For Each fileFound As String In GetBackupFiles("Daily_*.bck")
                 source.Add(fileFound)
             Next
             source.Sort()
