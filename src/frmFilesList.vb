@@ -215,14 +215,12 @@ Public Class frmFilesList
             AddFile(oMenuItem.Link, True)
             AddFile(sXFileConfigFile, True)
 
-            Dim sConfigEN As String = IO.Path.GetDirectoryName(sXFileConfigFile) & _
-                                      "\EN\" & IO.Path.GetFileName(sXFileConfigFile)
+            Dim sConfigEN As String = sXFileConfigFile.Insert(sXFileConfigFile.LastIndexOf("\"c) + 1, "EN\")
             If IO.File.Exists(sConfigEN) Then
                 AddFile(sConfigEN, True)
             End If
 
-            Dim sConfigIT As String = IO.Path.GetDirectoryName(sXFileConfigFile) & _
-                                      "\IT\" & IO.Path.GetFileName(sXFileConfigFile)
+            Dim sConfigIT As String = sXFileConfigFile.Insert(sXFileConfigFile.LastIndexOf("\"c) + 1, "IT\")
             If IO.File.Exists(sConfigIT) Then
                 AddFile(sConfigIT, True)
             End If
@@ -362,15 +360,15 @@ Public Class frmFilesList
             ' The EN test has to run before the generic "xdrive\" one, or the EN copy would be
             ' flattened to the root. Example: "XDrive\EN\app.ini" becomes "English_users\app.ini".
             If entry.ZipEntryFileName.StartsWith("xdrive\en\", StringComparison.OrdinalIgnoreCase) Then
-                entry.ZipEntryFileName = "English_users\" & IO.Path.GetFileName(entry.ZipEntryFileName)
+                entry.ZipEntryFileName = "English_users\" & entry.ZipEntryFileName.Substring(entry.ZipEntryFileName.LastIndexOf("\"c) + 1)
             End If
             If entry.ZipEntryFileName.StartsWith("xdrive\it\", StringComparison.OrdinalIgnoreCase) Then
-                entry.ZipEntryFileName = IO.Path.GetFileName(entry.ZipEntryFileName)
+                entry.ZipEntryFileName = entry.ZipEntryFileName.Substring(entry.ZipEntryFileName.LastIndexOf("\"c) + 1)
                 alternateIsPresent = True
             End If
 
             If entry.ZipEntryFileName.StartsWith("xdrive\", StringComparison.OrdinalIgnoreCase) Then
-                entry.ZipEntryFileName = IO.Path.GetFileName(entry.ZipEntryFileName)
+                entry.ZipEntryFileName = entry.ZipEntryFileName.Substring(entry.ZipEntryFileName.LastIndexOf("\"c) + 1)
             End If
         Next
 

@@ -348,9 +348,15 @@ Partial Public Class frmMain
         End Sub
 
         Private Sub AddGroup(ByVal sHeader As String, ByVal oItems As List(Of MenuItem), ByVal oCategories As Dictionary(Of MenuLeaf, String))
-            m_Form.grdStatList.AddValue(New Utility.Window.DataGridViewEx.GridRecord With {.Header = sHeader})
+            Dim oHeader As New Utility.Window.DataGridViewEx.GridRecord
+            oHeader.Header = sHeader
+            m_Form.grdStatList.AddValue(oHeader)
             For Each oItem As MenuItem In oItems
-                m_Form.grdStatList.AddValue(New StatRecord With {.Item = oItem, .Icon = DefaultIcon(oItem), .Category = oCategories(oItem)})
+                Dim oRecord As New StatRecord
+                oRecord.Item = oItem
+                oRecord.Icon = DefaultIcon(oItem)
+                oRecord.Category = oCategories(oItem)
+                m_Form.grdStatList.AddValue(oRecord)
             Next
         End Sub
 

@@ -43,7 +43,7 @@ Partial Public Class frmMain
             Next
 
             AddHandler m_Tree.DragDropEx, AddressOf m_Tree_DragDropEx
-            AddHandler m_Tree.DragOverEx, Sub(sender As Object, e As TreeViewEx.DragEventArgsEx) m_DragOverFromNodeEx(e)
+            AddHandler m_Tree.DragOverEx, AddressOf m_Tree_DragOverEx
             AddHandler m_Tree.NodeInfoNeeded, AddressOf m_Tree_NodeInfoNeeded
             AddHandler m_Tree.ToolTipNeeded, AddressOf m_Tree_ToolTipNeeded
             AddHandler ChangesMediator.Istance().OptionChangesNotify, AddressOf m_Changes_OptionChangesNotify
@@ -233,6 +233,10 @@ Partial Public Class frmMain
 #End Region
 
 #Region " Drag/Drop "
+        Private Sub m_Tree_DragOverEx(ByVal sender As Object, ByVal e As TreeViewEx.DragEventArgsEx)
+            m_DragOverFromNodeEx(e)
+        End Sub
+
         Private Sub m_Tree_ItemDrag(ByVal sender As Object, ByVal e As ItemDragEventArgs) Handles m_Tree.ItemDrag
             ' The tracker shows where the node would land and makes the tree raise DragDropEx.
             m_Tree.TrackerEnabled = True

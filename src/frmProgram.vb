@@ -830,8 +830,8 @@ Public Class frmProgram
             For iter As Integer = lisExtensions.Items.Count - 1 To 0 Step -1
                 If lisExtensions.GetSelected(iter) Then
                     Dim ext As String = lisExtensions.Items.Item(iter).ToString
-                    m_AssociationController.AssociatedProgram(ext) = ""
                     ProcessFileAssociation.DeAssociate(ext)
+                    m_AssociationController.AssociatedProgram(ext) = ""
                     lisExtensions.Items.RemoveAt(iter)
                 End If
             Next
@@ -847,12 +847,12 @@ Public Class frmProgram
         If lisExtensions.SelectedIndex > -1 Then
             ' With multiple selection, Text is the first selected item.
             Dim ext As String = lisExtensions.Text
-            m_AssociationController.AssociatedProgram(ext) = ""
             ProcessFileAssociation.DeAssociate(ext)
+            m_AssociationController.AssociatedProgram(ext) = ""
             lisExtensions.Items.RemoveAt(lisExtensions.SelectedIndex)
 
-            ' A double click moves the extension to the other section: it is cleared and
-            ' unregistered here, then stored and registered through the opposite controller.
+            ' A double click moves the extension to the other section: it is unregistered and
+            ' cleared here, then stored and registered through the opposite controller.
             Dim nextAssociationController As AssociationConstrollerState
             If m_AssociationController Is m_AssociationControllerPrimary Then
                 nextAssociationController = m_AssociationControllerAlternative

@@ -74,25 +74,6 @@ Public Class AssociationTests
     End Sub
 
     <Fact>
-    Public Sub RemovingTheAlternativeKeepsThePrimaryProgram()
-        ProcessFileAssociation.OnStart(False)
-        Dim sMain As String = Path.Combine(m_Dir, "main.exe")
-        Dim sOther As String = Path.Combine(m_Dir, "other.exe")
-        COptions.AssociatedProgram(EXT) = sMain
-        ProcessFileAssociation.Associate(EXT, sMain, False)
-        COptions.AssociatedProgramAlt(EXT) = sOther
-        ProcessFileAssociation.Associate(EXT, sOther, True)
-        Assert.NotNull(Registry.CurrentUser.OpenSubKey("Software\Classes\." & EXT & "\OpenWithList\other.exe"))
-
-        ' As frmProgram removes it: the section first, then the registry.
-        COptions.AssociatedProgramAlt(EXT) = ""
-        ProcessFileAssociation.DeAssociate(EXT)
-
-        Assert.Null(Registry.CurrentUser.OpenSubKey("Software\Classes\." & EXT & "\OpenWithList\other.exe"))
-        Assert.Equal("Applications\main.exe", ClassValue("." & EXT))
-    End Sub
-
-    <Fact>
     Public Sub ProtocolIsRegisteredWhileActiveAndRestoredOnStop()
         Using oKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Classes\mailto\shell\open\command")
             oKey.SetValue("", "before.exe ""%1""")

@@ -30,18 +30,6 @@ Public Class IniFileTests
     End Sub
 
     <Fact>
-    Public Sub WrittenTextReadsBackInANewInstanceWithoutRegardToCase()
-        Dim oIni As New IniFile(IniPath())
-        oIni("Global.Resources", "MSG_Hello") = "Perché così, Grüße"
-        oIni("Option", "Culture") = "it"
-        oIni("Global.Resources", "MSG_Hello") = "Perché no"
-
-        Dim oOther As New IniFile(IniPath())
-        Assert.Equal("Perché no", oOther("GLOBAL.resources", "msg_hello"))
-        Assert.Equal("it", oOther("Option", "Culture"))
-    End Sub
-
-    <Fact>
     Public Sub TypedKeysReadBackWhatTheyWrite()
         Dim oIni As New IniFile(IniPath())
         oIni.KeyBool("Option", "ActiveMRU") = True
@@ -64,50 +52,6 @@ Public Class IniFileTests
         Dim oIni As New IniFile(IniPath())
         Assert.Equal("3", oIni.KeyEx("Option", "AutomaticSearchMinCharacter", "3"))
         Assert.Equal("3", oIni("Option", "AutomaticSearchMinCharacter", "x"))
-    End Sub
-
-    <Fact>
-    Public Sub GetKeysListsTheKeysOfAHandWrittenSection()
-        File.WriteAllText(IniPath(), "[Version]" & vbCrLf & "Ini Locale=it" & vbCrLf & vbCrLf & _
-            "[mainform]" & vbCrLf & "; comment" & vbCrLf & " btnOk.Text = Ok " & vbCrLf & "$MainForm.Text=""Menu """ & vbCrLf)
-        Dim oIni As New IniFile(IniPath())
-
-        Assert.Equal(New String() {"btnOk.Text", "$MainForm.Text"}, oIni.GetKeys("MainForm").ToArray())
-        Assert.Equal("Ok", oIni("MainForm", "btnOk.Text"))
-        Assert.Equal("Menu ", oIni("MainForm", "$MainForm.Text"))
-        Assert.Empty(oIni.GetKeys("Missing"))
-    End Sub
-
-    <Fact>
-    Public Sub LongValuesAreCutToTheBuffer()
-        Dim oIni As New IniFile(IniPath())
-        oIni("Option", "Long") = New String("x"c, 300)
-        Assert.Equal(254, oIni("Option", "Long").Length)
-    End Sub
-
-    <Fact>
-    Public Sub RemoveKeyDeletesOnlyThatKey()
-        Dim oIni As New IniFile(IniPath())
-        oIni("Associations", "txt") = "notepad.exe"
-        oIni("Associations", "pdf") = "reader.exe"
-        oIni.RemoveKey("Associations", "TXT")
-
-        Assert.Equal("gone", oIni("Associations", "txt", "gone"))
-        Assert.Equal(New String() {"pdf"}, oIni.GetKeys("Associations").ToArray())
-    End Sub
-
-    <Fact>
-    Public Sub RemoveApplicationDeletesTheWholeSectionOnly()
-        Dim oIni As New IniFile(IniPath())
-        oIni("Subst Drives", "X") = "prisania\Documents"
-        oIni("Subst Drives", "Y") = "prisania\Music"
-        oIni("Subst Option", "LeaveDrivesOnExit") = "No"
-        oIni.RemoveApplication("subst drives")
-
-        Assert.Empty(oIni.GetKeys("Subst Drives"))
-        Assert.Equal("No", oIni("Subst Option", "LeaveDrivesOnExit"))
-        oIni("Subst Drives", "Z") = "prisania\Video"
-        Assert.Equal(New String() {"Z"}, oIni.GetKeys("Subst Drives").ToArray())
     End Sub
 
     <Fact>

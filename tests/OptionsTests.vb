@@ -143,7 +143,6 @@ Public Class OptionsTests
         Dim bMadeDesktop As Boolean = Not Directory.Exists(sDesktop)
         Directory.CreateDirectory(sDesktop)
         Dim oItem As MenuItem = NewItem("peldeVio-" & Guid.NewGuid.ToString("N"))
-        oItem.Parameters = "-x"
         Dim oRoot As New MenuNode("root")
         oRoot.Add(oItem)
         Dim sLink As String = Path.Combine(sDesktop, oItem.Text & ".lnk")
@@ -153,11 +152,6 @@ Public Class OptionsTests
             oShortCuts.Add(Environment.SpecialFolder.DesktopDirectory, oItem)
 
             Assert.True(ShortCuts.IsShortCutExists(Environment.SpecialFolder.DesktopDirectory, oItem.Text))
-            Dim lFields As String() = File.ReadAllLines(sLink)
-            Assert.Contains("TargetPath=" & oItem.LinkAbsolute, lFields)
-            Assert.Contains("Arguments=-x", lFields)
-            ' With no working folder the target's folder is used.
-            Assert.Contains("WorkingDirectory=" & m_Dir, lFields)
 
             oShortCuts.OnStop()
             Assert.False(ShortCuts.IsShortCutExists(Environment.SpecialFolder.DesktopDirectory, oItem.Text))

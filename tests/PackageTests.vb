@@ -187,6 +187,28 @@ Public Class PackageTests
     End Sub
 
     <Fact>
+    Public Sub ExportedXSoftwareTakesItsEnglishConfigAlong()
+        NewSuite()
+        Write("prisania\XDrive\X-Pkg.exe", "x")
+        Write("prisania\XDrive\X-Pkg.ini", "[Setup]" & vbCrLf & "AppName=Pkg" & vbCrLf)
+        Write("prisania\XDrive\EN\X-Pkg.ini", "English config")
+        Dim oItem As Data.Mnu.MenuItem = AddProgram("X-Pkg", "prisania\XDrive\X-Pkg.exe")
+        Dim sZip As String = Path.Combine(Path.GetTempPath(), "pkg-" & Guid.NewGuid.ToString("N") & ".zip")
+
+        Using oList As frmFilesList = StartFilesList(oItem, frmFilesList.Mode.Export)
+            Fld(oList, "m_ZipFileName").SetValue(oList, sZip)
+            RunWorker(oList, "thCreatePackage")
+        End Using
+        Using oZip As New ZipFile(sZip)
+            Assert.NotNull(oZip.GetEntry("English_users/X-Pkg.ini"))
+        End Using
+
+        NewSuite()
+        Install(sZip)
+        Assert.Equal("English config", Read("prisania\XDrive\EN\X-Pkg.ini"))
+    End Sub
+
+    <Fact>
     Public Sub RemoveKeepsTheUserFoldersWhenAsked()
         NewSuite()
         Dim sGone() As String = {"prisania\Bin\Rem\rem.exe", "prisania\Bin\Rem\rem.dll", "prisania\Downloads\Rem\setup.zip"}

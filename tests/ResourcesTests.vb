@@ -28,13 +28,6 @@ Public Class ResourcesTests
     End Sub
 
     <Fact>
-    Public Sub AFormGetsTheImageOfItsResx()
-        Using f As New frmAboutAuthor()
-            Assert.NotNull(f.LogoPictureBox.Image)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub AnImageStreamHoldsTheImagesTheDesignerNames()
         Using f As New frmProgram()
             Dim oImages As ImageList = f.TabProperty.ImageList

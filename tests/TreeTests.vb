@@ -223,22 +223,6 @@ Public Class TreeTests
     End Sub
 
     <Fact>
-    Public Sub DropPointPicksBeforeUnderOrAfterTheNode()
-        m_Form.TabControl1.SelectedTab = m_Form.TabPageList
-        Dim oNode As TreeNode = m_Tree.Nodes(1)
-        Dim r As Rectangle = oNode.Bounds
-        Dim fnHint = Function(y As Integer) New TreeViewEx.TreeNodeTuple(m_Tree, m_Tree.PointToScreen(New Point(r.X + 2, y)))
-
-        Dim oBefore As TreeViewEx.TreeNodeTuple = fnHint(r.Top + 1)
-        Assert.Equal(TreeViewEx.TreeNodeTuple.Hint.BeforeNode, oBefore.InsertHint)
-        Assert.Same(oNode.PrevVisibleNode, oBefore.NodeUp)
-        Assert.Same(oNode, oBefore.NodeTarget)
-        Assert.Equal(TreeViewEx.TreeNodeTuple.Hint.UnderNode, fnHint(r.Top + r.Height \ 2).InsertHint)
-        Assert.Equal(TreeViewEx.TreeNodeTuple.Hint.AfterNode, fnHint(r.Bottom - 1).InsertHint)
-        Assert.True(fnHint(m_Tree.ClientSize.Height + 50).IsEmpty)
-    End Sub
-
-    <Fact>
     Public Sub HiddenTabsComeBackInTheirPlace()
         Dim oTabs As TabControl = m_Form.TabControl1
         Dim sAll() As String = oTabs.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray()

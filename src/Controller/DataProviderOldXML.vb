@@ -157,9 +157,9 @@ Namespace Controller
         Public Sub MakeBackUp() Implements IDataProvider.MakeBackUp
             Try
                 ' Runs before the new timestamped copy and even when ActiveBackup is off, so daily
-                ' copies come only from earlier timestamped backups. If the backup folder is
-                ' missing, GetBackupFiles throws there and the outer Catch ends the method silently with
-                ' no copy at all.
+                ' copies come only from earlier timestamped backups. On Windows, if the backup
+                ' folder is missing, GetBackupFiles throws there and the outer Catch ends the method
+                ' silently with no copy at all.
                 MakeDailyBackup()
 
                 If COptions.ActiveBackup Then
@@ -167,7 +167,7 @@ Namespace Controller
                     ' trimming below uses to find the oldest files. The path is relative to the
                     ' current directory. Overwrite is on, so two backups within the same second
                     ' keep only the later one.
-                    Dim backupFile As String = String.Format("{0}prisaNiaLauncher_{1}.bck", "prisania\Backups\prisania_launcher\", Format(Now, "yyyy-MM-dd-hh-mm-ss"))
+                    Dim backupFile As String = String.Format("{0}prisaNiaLauncher_{1}.bck", "prisania\Backups\prisania_launcher\", Format(Now, "yyyy-MM-dd-HH-mm-ss"))
 
                     Try
                         File.Copy(Me.FileName, backupFile, True)
@@ -203,7 +203,7 @@ Namespace Controller
 
         Public Sub ClearBackUp() Implements IDataProvider.ClearBackUp
             ' Deletes only timestamped backups; Daily_ files stay. A failed delete is ignored, but
-            ' a missing folder makes GetBackupFiles throw to the caller.
+            ' on Windows a missing folder makes GetBackupFiles throw to the caller.
             For Each fileFound As String In GetBackupFiles("prisaNiaLauncher_*.bck")
                 Try
                     File.Delete(fileFound)
@@ -775,7 +775,7 @@ Namespace Controller
             ' loop below then sees one more change of day and handles the last real day too. It is
             ' never copied, because only the file before a change of day is copied. It also makes
             ' source.Count at least 1.
-            source.Add(String.Format("{0}prisaNiaLauncher_{1}.bck", "prisania\Backups\prisania_launcher\", Format(Date.MaxValue, "yyyy-MM-dd-hh-mm-ss")))
+            source.Add(String.Format("{0}prisaNiaLauncher_{1}.bck", "prisania\Backups\prisania_launcher\", Format(Date.MaxValue, "yyyy-MM-dd-HH-mm-ss")))
             source.Sort()
 
             If source.Count > 0 Then

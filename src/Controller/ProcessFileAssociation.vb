@@ -104,19 +104,12 @@ Namespace Controller
         End Sub
 
         ''' <summary>
-        ''' Puts back the extension's keys, then registers again what the options still hold for
-        ''' it, so the callers clear their own section first.
+        ''' Puts back the extension's keys as they were before the first change; nothing is
+        ''' registered again.
         ''' </summary>
         Public Shared Sub DeAssociate(ByVal ext As String)
             RestoreKey(KEY_CLASSES & "." & ext)
             RestoreKey(String.Format(KEY_USER_CHOICE, ext))
-
-            If Not String.IsNullOrEmpty(COptions.AssociatedProgram(ext)) Then
-                Associate(ext, COptions.AssociatedProgram(ext), False)
-            End If
-            If Not String.IsNullOrEmpty(COptions.AssociatedProgramAlt(ext)) Then
-                Associate(ext, COptions.AssociatedProgramAlt(ext), True)
-            End If
         End Sub
 
         ''' <summary>

@@ -47,26 +47,26 @@ Namespace Controller
 
         Sub EntryOnLeaf(ByVal depth As Integer, ByVal itemLeaf As MenuLeaf) Implements IMenuExplorer.EntryOnLeaf
             If itemLeaf.LeafType <> MenuLeafType.Separator Then
-              ' An item that cannot start is logged, so the other items still run (and a start on
-              ' the worker thread does not end the program).
-              Try
-                If m_EventState = EventState.Start Then
-                    If itemLeaf.AutorunMode = MenuAutorunMode.OnStartupAlways Then
-                        ItemShell.Istance.Execute(itemLeaf, False, False, False)
-                    ElseIf itemLeaf.AutorunMode = MenuAutorunMode.IfNoInstances Then
-                        'On windows XP it seems that after reboot the shortcut in the sendto dir is not deleted
-                        'and so an enduser session will find twice the name of the corresponding app
-                        'Checking instances is a workaround under XP
-                        ItemShell.Istance.Execute(itemLeaf, False, False, True)
+                ' An item that cannot start is logged, so the other items still run (and a start on
+                ' the worker thread does not end the program).
+                Try
+                    If m_EventState = EventState.Start Then
+                        If itemLeaf.AutorunMode = MenuAutorunMode.OnStartupAlways Then
+                            ItemShell.Istance.Execute(itemLeaf, False, False, False)
+                        ElseIf itemLeaf.AutorunMode = MenuAutorunMode.IfNoInstances Then
+                            'On windows XP it seems that after reboot the shortcut in the sendto dir is not deleted
+                            'and so an enduser session will find twice the name of the corresponding app
+                            'Checking instances is a workaround under XP
+                            ItemShell.Istance.Execute(itemLeaf, False, False, True)
+                        End If
+                    Else
+                        If itemLeaf.AutorunMode = MenuAutorunMode.OnShutdown Then
+                            ItemShell.Istance.Execute(itemLeaf, False, False, False)
+                        End If
                     End If
-                Else
-                    If itemLeaf.AutorunMode = MenuAutorunMode.OnShutdown Then
-                        ItemShell.Istance.Execute(itemLeaf, False, False, False)
-                    End If
-                End If
-              Catch ex As Exception
-                Utility.Message.WriteError(ex)
-              End Try
+                Catch ex As Exception
+                    Utility.Message.WriteError(ex)
+                End Try
             End If
         End Sub
 

@@ -9,10 +9,6 @@ Namespace Utility
 
 		#End Region
 
-		#Region " Externals "
-
-		#End Region
-
 		#Region " Constructors "
 
 			''' <summary>
