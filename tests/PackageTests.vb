@@ -152,6 +152,15 @@ Public Class PackageTests
         Return CType(Value(oNode, "MenuComponent"), Data.Mnu.MenuItem)
     End Function
 
+    '''<summary>The main window's end of Install Software: the package's program joins a category.</summary>
+    Private Function AddToMenu(ByVal oStop As XInstaller.EventArgsStop) As Data.Mnu.MenuItem
+        AddProgram("Other", "other.exe")
+        Dim oCategory As TreeNode = m_Tree.SelectedNode.Parent
+        Fld(m_Main, "m_oCurrentInstallTreeNode").SetValue(m_Main, oCategory)
+        Run(m_Main, "m_oXInstaller_Notify", oStop)
+        Return MenuItemAt(oCategory.LastNode)
+    End Function
+
     <Fact>
     Public Sub ExportedProgramInstallsIntoACleanSuite()
         NewSuite()
@@ -176,11 +185,7 @@ Public Class PackageTests
         Next
         Dim oStop As XInstaller.EventArgsStop = Assert.IsType(Of XInstaller.EventArgsStop)(lsEvents.Last())
 
-        AddProgram("Other", "other.exe")
-        Dim oCategory As TreeNode = m_Tree.SelectedNode.Parent
-        Fld(m_Main, "m_oCurrentInstallTreeNode").SetValue(m_Main, oCategory)
-        Run(m_Main, "m_oXInstaller_Notify", oStop)
-        Dim oInstalled As Data.Mnu.MenuItem = CType(Value(oCategory.LastNode, "MenuComponent"), Data.Mnu.MenuItem)
+        Dim oInstalled As Data.Mnu.MenuItem = AddToMenu(oStop)
         Assert.Equal("Pkg", oInstalled.Text)
         Assert.Equal(sFiles(0), oInstalled.Link)
         Assert.Equal("A packaged program", oInstalled.Description)
@@ -206,6 +211,19 @@ Public Class PackageTests
         NewSuite()
         Install(sZip)
         Assert.Equal("English config", Read("prisania\XDrive\EN\X-Pkg.ini"))
+    End Sub
+
+    <Fact>
+    Public Sub InstalledProgramRunsFromItsMenuItem()
+        Dim sSuite As String = NewSuite()
+        Dim sConfig As String = "X-Tool.ini|[FileToRun]" & vbCrLf & "PathToExe=$bin$\tool\run.sh" & vbCrLf
+        Dim lsEvents As List(Of XInstaller.EventArgs) = Install(MakeZip("X-Tool.exe", sConfig, "Bin/tool/run.sh|#!/bin/sh" & vbLf & "echo ""$@"" > proof.txt" & vbLf))
+        Dim oItem As Data.Mnu.MenuItem = AddToMenu(CType(lsEvents.Last(), XInstaller.EventArgsStop))
+        oItem.Parameters = "one two"
+
+        Controller.ItemShell.Istance.Execute(oItem, False, False, False)
+
+        Assert.Equal("one two", RunTests.WaitForFile(Path.Combine(sSuite, "proof.txt")))
     End Sub
 
     <Fact>

@@ -21,7 +21,7 @@ Public Class RunTests
         Return sPath
     End Function
 
-    Private Shared Function WaitForFile(ByVal sPath As String) As String
+    Friend Shared Function WaitForFile(ByVal sPath As String) As String
         For i As Integer = 1 To 100
             If File.Exists(sPath) AndAlso New FileInfo(sPath).Length > 0 Then Return File.ReadAllText(sPath).Trim()
             Threading.Thread.Sleep(100)

@@ -128,4 +128,31 @@ Public Class TabsTests
         Assert.True(m_Form.panStatGeneral.Visible)
     End Sub
 
+    ''' <summary>
+    ''' The desktop's opener is an xdg-open first on PATH that writes down what it is handed.
+    ''' </summary>
+    <Fact>
+    Public Sub AboutLinksAndFoldersGoToTheDesktopOpener()
+        Dim sBin As String = Path.Combine(Path.GetTempPath(), "peldeVio-opener-" & Guid.NewGuid.ToString("N"))
+        Dim sOpened As String = Path.Combine(sBin, "opened.txt")
+        Directory.CreateDirectory(sBin)
+        File.WriteAllText(Path.Combine(sBin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" >> """ & sOpened & """" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(sBin, "xdg-open") & """").WaitForExit()
+        Dim sPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", sBin & ":" & sPath)
+        Try
+            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_Form.lnkLicense, {New LinkLabelLinkClickedEventArgs(Nothing)})
+            Assert.Equal(MyResources.URL_LICENSE, RunTests.WaitForFile(sOpened))
+            File.Delete(sOpened)
+
+            Assert.True(Utility.Shell.OpenFolder(sBin))
+            Assert.Equal(sBin, RunTests.WaitForFile(sOpened))
+
+            ' An empty address is an error, as on Windows: nothing is opened.
+            Assert.False(Utility.Shell.ExecuteProcess("", "", ""))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", sPath)
+        End Try
+    End Sub
+
 End Class

@@ -57,6 +57,32 @@ Namespace Utility
 						processInfo.WindowStyle = ProcessWindowStyle.Maximized
 				End Select
 
+				' Under Mono a program's name may not hold "\" (Mono reads each one as a folder), and
+				' shell execute never runs the desktop's opener. A .NET program or a script of such a
+				' name runs through mono or /bin/sh with its literal name as the first argument; what
+				' is not a program (a document, a folder, an address) is handed to xdg-open.
+				If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not String.IsNullOrEmpty(processInfo.FileName) Then
+					Dim sHeader As String = ""
+					If File.Exists(processInfo.FileName) Then
+						Dim aHeader(1) As Byte
+						Using oFile As FileStream = File.OpenRead(processInfo.FileName)
+							oFile.Read(aHeader, 0, 2)
+						End Using
+						sHeader = System.Text.Encoding.ASCII.GetString(aHeader)
+					End If
+					If sHeader = "MZ" OrElse sHeader = "#!" OrElse sHeader = Chr(127) & "E" Then
+						If processInfo.FileName.Contains("\") Then
+							processInfo.Arguments = String.Format("""{0}"" {1}", processInfo.FileName, Parameter)
+							processInfo.FileName = If(sHeader = "MZ", "mono", "/bin/sh")
+							processInfo.UseShellExecute = False
+						End If
+					Else
+						processInfo.Arguments = String.Format("""{0}""", processInfo.FileName)
+						processInfo.FileName = "xdg-open"
+						processInfo.UseShellExecute = False
+					End If
+				End If
+
 				Process.Start(processInfo)
 				Return True
 			Catch ex As Exception

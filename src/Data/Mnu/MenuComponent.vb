@@ -506,6 +506,9 @@ Namespace Data.Mnu
                                 Dim sParamValue = oIniFile("Setup", sParamKey)
                                 m_XRealExePathCached = m_XRealExePathCached.Replace($"${sParamKey.ToLower()}$", sParamValue)
                             Next
+                            ' A tag followed by "\" ("$bin$\app\app.exe") leaves a doubled separator, which
+                            ' Windows reads as one; under Mono "\" is part of the file's name.
+                            m_XRealExePathCached = m_XRealExePathCached.Replace("\\", "\")
 
                             m_XRealExePathCached = Globals.RelativeToAbsolute(m_XRealExePathCached)
 
