@@ -357,18 +357,21 @@ Public Class frmFilesList
                 entry.ZipEntryFileName = entry.ZipEntryFileName.Remove(0, baseDir.Length)
             End If
 
+            ' The part after the last "\" (Path.GetFileName does not split at "\" under Mono).
+            Dim sFileName As String = entry.ZipEntryFileName.Substring(entry.ZipEntryFileName.LastIndexOf("\"c) + 1)
+
             ' The EN test has to run before the generic "xdrive\" one, or the EN copy would be
             ' flattened to the root. Example: "XDrive\EN\app.ini" becomes "English_users\app.ini".
             If entry.ZipEntryFileName.StartsWith("xdrive\en\", StringComparison.OrdinalIgnoreCase) Then
-                entry.ZipEntryFileName = "English_users\" & entry.ZipEntryFileName.Substring(entry.ZipEntryFileName.LastIndexOf("\"c) + 1)
+                entry.ZipEntryFileName = "English_users\" & sFileName
             End If
             If entry.ZipEntryFileName.StartsWith("xdrive\it\", StringComparison.OrdinalIgnoreCase) Then
-                entry.ZipEntryFileName = entry.ZipEntryFileName.Substring(entry.ZipEntryFileName.LastIndexOf("\"c) + 1)
+                entry.ZipEntryFileName = sFileName
                 alternateIsPresent = True
             End If
 
             If entry.ZipEntryFileName.StartsWith("xdrive\", StringComparison.OrdinalIgnoreCase) Then
-                entry.ZipEntryFileName = entry.ZipEntryFileName.Substring(entry.ZipEntryFileName.LastIndexOf("\"c) + 1)
+                entry.ZipEntryFileName = sFileName
             End If
         Next
 
