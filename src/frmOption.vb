@@ -37,9 +37,9 @@ Public Class frmOption
         chkHoldSize.Checked = COptions.HoldSize
         chkWindowTitleSmall.Checked = COptions.WindowTitleSmall
         chkMainOnTop.Checked = COptions.MainOnTop
-        nudOpacity.Value = Math.Max(nudOpacity.Minimum, Math.Min(nudOpacity.Maximum, CDec(COptions.Opacity * 100)))
+        SetValue(nudOpacity, CDec(COptions.Opacity * 100))
         chkDockEnabled.Checked = COptions.DockEnabled
-        nudDockBorderPercentage.Value = Math.Max(nudDockBorderPercentage.Minimum, Math.Min(nudDockBorderPercentage.Maximum, COptions.DockBorderPercentage))
+        SetValue(nudDockBorderPercentage, COptions.DockBorderPercentage)
         fodTreeViewFont.Font = COptions.TreeView_Font
         chkExpertMode.Checked = COptions.ExpertMode
 
@@ -48,13 +48,13 @@ Public Class frmOption
         cmbActionClickLeft.SelectedIndex = CInt(COptions.ActionClickLeft)
         chkActiveMRU.Checked = COptions.ActiveMRU
         chkActiveSubMenuMRU.Checked = COptions.ActiveSubMenuMRU
-        nudMRUNumber.Value = Math.Max(nudMRUNumber.Minimum, Math.Min(nudMRUNumber.Maximum, COptions.MRUNumber))
+        SetValue(nudMRUNumber, COptions.MRUNumber)
 
         chkActiveBackup.Checked = COptions.ActiveBackup
-        nudBackupNumber.Value = Math.Max(nudBackupNumber.Minimum, Math.Min(nudBackupNumber.Maximum, COptions.BackupNumber))
+        SetValue(nudBackupNumber, COptions.BackupNumber)
         chkActiveHotKey.Checked = COptions.ActiveHotKey
         chkAutomaticSearch.Checked = COptions.AutomaticSearch
-        nudAutomaticSearchMinCharacter.Value = Math.Max(nudAutomaticSearchMinCharacter.Minimum, Math.Min(nudAutomaticSearchMinCharacter.Maximum, COptions.AutomaticSearchMinCharacter))
+        SetValue(nudAutomaticSearchMinCharacter, COptions.AutomaticSearchMinCharacter)
         chkHideSearch.Checked = COptions.HideSearch
         chkHideStats.Checked = COptions.HideStats
         chkAutoWebCheck.Checked = COptions.AutoWebCheck
@@ -74,6 +74,13 @@ Public Class frmOption
         m_bDrivesChanged = False
         chkLeaveDrivesOnExit.Checked = COptions.LeaveDrivesOnExit
         chkSubstAlsoAsAdmin.Checked = COptions.SubstAlsoAsAdmin
+    End Sub
+
+    ''' <summary>
+    ''' A value outside the box's range is taken to its nearest bound.
+    ''' </summary>
+    Private Shared Sub SetValue(ByVal nud As NumericUpDown, ByVal value As Decimal)
+        nud.Value = Math.Max(nud.Minimum, Math.Min(nud.Maximum, value))
     End Sub
 
     ''' <summary>
