@@ -14,13 +14,7 @@ Public Class AssociationTests
     Private Const EXT As String = "pvtest"
 
     Private ReadOnly m_OldDir As String = Directory.GetCurrentDirectory()
-    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "peldeVio-assoc-" & Guid.NewGuid.ToString("N"))
-
-    Public Sub New()
-        Directory.CreateDirectory(m_Dir)
-        Directory.SetCurrentDirectory(m_Dir)
-        Globals.CurrentDir = m_Dir
-    End Sub
+    Private ReadOnly m_Dir As String = NewSuite("assoc")
 
     Public Sub Dispose() Implements IDisposable.Dispose
         ProcessFileAssociation.OnStop(False)

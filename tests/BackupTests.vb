@@ -13,10 +13,7 @@ Public Class BackupTests
     Private ReadOnly m_OldDir As String = Directory.GetCurrentDirectory()
 
     Public Sub New()
-        Dim sSuite As String = Path.Combine(Path.GetTempPath(), "backups-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(sSuite)
-        Directory.SetCurrentDirectory(sSuite)
-        Globals.InitializeEnvironment()
+        NewSuite("backups")
         File.WriteAllText("prisania\User\prisania_launcher\prisania.xml", "<start><files></files></start>")
     End Sub
 

@@ -15,14 +15,7 @@ Public Class IconCacherTests
 
     Private ReadOnly m_OldDir As String = Directory.GetCurrentDirectory()
     Private ReadOnly m_OldCurrentDir As String = Globals.CurrentDir
-    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "peldeVio-icons-" & Guid.NewGuid.ToString("N"))
-
-    Public Sub New()
-        Directory.CreateDirectory(m_Dir)
-        Directory.SetCurrentDirectory(m_Dir)
-        Globals.CurrentDir = m_Dir
-        Globals.InitializeEnvironment()
-    End Sub
+    Private ReadOnly m_Dir As String = NewSuite("icons")
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.SetCurrentDirectory(m_OldDir)

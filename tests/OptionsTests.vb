@@ -13,13 +13,7 @@ Public Class OptionsTests
     Implements IDisposable
 
     Private ReadOnly m_OldDir As String = Directory.GetCurrentDirectory()
-    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "peldeVio-options-" & Guid.NewGuid.ToString("N"))
-
-    Public Sub New()
-        Directory.CreateDirectory(m_Dir)
-        Directory.SetCurrentDirectory(m_Dir)
-        Globals.CurrentDir = m_Dir
-    End Sub
+    Private ReadOnly m_Dir As String = NewSuite("options")
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.SetCurrentDirectory(m_OldDir)

@@ -31,16 +31,6 @@ Public Class PackageTests
         Return o.GetType().GetProperty(name, BF).GetValue(o, Nothing)
     End Function
 
-    ''' <summary>An empty suite folder that becomes the current one.</summary>
-    Private Shared Function NewSuite() As String
-        Dim sSuite As String = Path.Combine(Path.GetTempPath(), "peldeVio-pkg-" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(sSuite)
-        Directory.SetCurrentDirectory(sSuite)
-        Globals.CurrentDir = sSuite
-        Globals.InitializeEnvironment()
-        Return sSuite
-    End Function
-
     Private Shared Sub Write(ByVal sRelative As String, ByVal sText As String)
         File.WriteAllText(Globals.RelativeToAbsolute(sRelative), sText)
     End Sub
@@ -163,7 +153,7 @@ Public Class PackageTests
 
     <Fact>
     Public Sub ExportedProgramInstallsIntoACleanSuite()
-        NewSuite()
+        NewSuite("pkg")
         Dim sFiles() As String = {"prisania\Bin\Pkg\pkg.exe", "prisania\Bin\Pkg\data\a.dat", "prisania\User\Pkg\settings.ini"}
         For Each sFile As String In sFiles
             Write(sFile, "content of " & sFile)
@@ -178,7 +168,7 @@ Public Class PackageTests
         End Using
         Assert.Equal("JobZipEnded", m_Notices.Last())
 
-        NewSuite()
+        NewSuite("pkg")
         Dim lsEvents As List(Of XInstaller.EventArgs) = Install(sZip)
         For Each sFile As String In sFiles
             Assert.Equal("content of " & sFile, Read(sFile))
@@ -193,7 +183,7 @@ Public Class PackageTests
 
     <Fact>
     Public Sub ExportedXSoftwareTakesItsEnglishConfigAlong()
-        NewSuite()
+        NewSuite("pkg")
         Write("prisania\XDrive\X-Pkg.exe", "x")
         Write("prisania\XDrive\X-Pkg.ini", "[Setup]" & vbCrLf & "AppName=Pkg" & vbCrLf)
         Write("prisania\XDrive\EN\X-Pkg.ini", "English config")
@@ -208,14 +198,14 @@ Public Class PackageTests
             Assert.NotNull(oZip.GetEntry("English_users/X-Pkg.ini"))
         End Using
 
-        NewSuite()
+        NewSuite("pkg")
         Install(sZip)
         Assert.Equal("English config", Read("prisania\XDrive\EN\X-Pkg.ini"))
     End Sub
 
     <Fact>
     Public Sub InstalledProgramRunsFromItsMenuItem()
-        Dim sSuite As String = NewSuite()
+        Dim sSuite As String = NewSuite("pkg")
         Dim sConfig As String = "X-Tool.ini|[FileToRun]" & vbCrLf & "PathToExe=$bin$\tool\run.sh" & vbCrLf
         Dim lsEvents As List(Of XInstaller.EventArgs) = Install(MakeZip("X-Tool.exe", sConfig, "Bin/tool/run.sh|#!/bin/sh" & vbLf & "echo ""$@"" > proof.txt" & vbLf))
         Dim oItem As Data.Mnu.MenuItem = AddToMenu(CType(lsEvents.Last(), XInstaller.EventArgsStop))
@@ -228,7 +218,7 @@ Public Class PackageTests
 
     <Fact>
     Public Sub RemoveKeepsTheUserFoldersWhenAsked()
-        NewSuite()
+        NewSuite("pkg")
         Dim sGone() As String = {"prisania\Bin\Rem\rem.exe", "prisania\Bin\Rem\rem.dll", "prisania\Downloads\Rem\setup.zip"}
         Dim sKept() As String = {"prisania\User\Rem\prefs.ini", "prisania\Documents\Rem\doc.txt"}
         For Each sFile As String In sGone.Concat(sKept)
@@ -249,7 +239,7 @@ Public Class PackageTests
 
     <Fact>
     Public Sub XSoftwarePackageGoesToXDriveAndNamesItsExecutable()
-        NewSuite()
+        NewSuite("pkg")
         Dim lsEvents As List(Of XInstaller.EventArgs) = Install(MakeZip("X-Tool.exe", "X-Tool.ini", "English_users/X-Tool.ini", "Bin/Tool/tool.exe", "Readme/wpp_description.txt"))
 
         Assert.Equal("X-Tool.ini", Read("prisania\XDrive\X-Tool.ini"))
@@ -266,7 +256,7 @@ Public Class PackageTests
 
     <Fact>
     Public Sub PackageWithoutProgramIsRefusedBeforeUnpacking()
-        NewSuite()
+        NewSuite("pkg")
         Dim lsEvents As List(Of XInstaller.EventArgs) = Install(MakeZip("Bin/Junk/readme.txt"))
 
         Dim oAbort As XInstaller.EventArgsAbort = Assert.IsType(Of XInstaller.EventArgsAbort)(lsEvents.Single())
@@ -276,7 +266,7 @@ Public Class PackageTests
 
     <Fact>
     Public Sub SamePackageIsTheInstalledProgramWithTheSameVersion()
-        NewSuite()
+        NewSuite("pkg")
         Write("prisania\XDrive\X-Same.exe", "")
         Write("prisania\XDrive\X-Same.ini", "[Version]" & vbCrLf & "Soft.Version=1.0" & vbCrLf)
 
@@ -287,7 +277,7 @@ Public Class PackageTests
 
     <Fact>
     Public Sub PortableProgramIsCopiedWithItsFolderThroughTheWizard()
-        NewSuite()
+        NewSuite("pkg")
         Dim sSource As String = Path.Combine(Path.GetTempPath(), "pkg-src-" & Guid.NewGuid.ToString("N"), "Tool")
         Directory.CreateDirectory(Path.Combine(sSource, "res"))
         File.WriteAllText(Path.Combine(sSource, "tool.exe"), "tool")
@@ -316,7 +306,7 @@ Public Class PackageTests
 
     <Fact>
     Public Sub FolderAndOtherFileAreAddedThroughTheProgramDialog()
-        Dim sSuite As String = NewSuite()
+        Dim sSuite As String = NewSuite("pkg")
         Dim sFolder As String = Path.Combine(Path.GetTempPath(), "pkg-dir-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(sFolder)
         Dim sFile As String = Path.Combine(sSuite, "notes.txt")

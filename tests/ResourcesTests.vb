@@ -11,14 +11,7 @@ Public Class ResourcesTests
 
     Private ReadOnly m_OldDir As String = Directory.GetCurrentDirectory()
     Private ReadOnly m_OldCurrentDir As String = Globals.CurrentDir
-    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "peldeVio-res-" & Guid.NewGuid.ToString("N"))
-
-    Public Sub New()
-        Directory.CreateDirectory(m_Dir)
-        Directory.SetCurrentDirectory(m_Dir)
-        Globals.CurrentDir = m_Dir
-        Globals.InitializeEnvironment()
-    End Sub
+    Private ReadOnly m_Dir As String = NewSuite("res")
 
     Public Sub Dispose() Implements IDisposable.Dispose
         ResourceManagerLite.CurrentLanguageFile = ""

@@ -28,10 +28,7 @@ Public Class TabsFixture
     Public ReadOnly Form As frmMain
 
     Public Sub New()
-        Dim sDir As String = Path.Combine(Path.GetTempPath(), "peldeVio-tabs-" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(sDir)
-        Directory.SetCurrentDirectory(sDir)
-        Globals.CurrentDir = sDir
+        NewSuite("tabs")
         COptions.AutoWebCheck = False
         COptions.ActiveTrayIcon = False
         COptions.SplitterOpened = True

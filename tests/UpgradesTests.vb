@@ -29,18 +29,14 @@ Public Class UpgradesTests
     ''' </summary>
     Private Shared ReadOnly m_Notices As Queue(Of NotifyWindow) = GetType(NotifyQueuer).GetField("m_NotifyQueue", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
 
-    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "peldeVio-upg-" & Guid.NewGuid.ToString("N"))
     Private ReadOnly m_OldDir As String = Directory.GetCurrentDirectory()
+    Private ReadOnly m_Dir As String = NewSuite("upg")
     Private ReadOnly m_Listener As New HttpListener()
     Private ReadOnly m_Release As New ManualResetEvent(True)
     Private ReadOnly m_Url As String
     Private ReadOnly m_OldMain As frmMain
 
     Public Sub New()
-        Directory.CreateDirectory(m_Dir)
-        Directory.SetCurrentDirectory(m_Dir)
-        Globals.CurrentDir = m_Dir
-        Globals.InitializeEnvironment()
         ' A main form without a window handle: frmUpgrades then shows on the thread that clicks.
         m_OldMain = Globals.frmMain
         Globals.frmMain = New frmMain()
