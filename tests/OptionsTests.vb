@@ -102,33 +102,51 @@ Public Class OptionsTests
         Assert.EndsWith("subst.exe Y: /d", lRemove(1))
     End Sub
 
-    <Fact>
-    Public Sub HotKeyOfAnItemIsRegisteredAndRetrieved()
-        Dim oRoot As New MenuNode("root")
-        Dim oItem As MenuItem = NewItem("hotkey")
-        oItem.HotKey = True
-        oItem.HotKeyModifier = MenuHotKeyModifier.ShiftCtrlAlt
-        oItem.HotKeyCode = MenuHotKeyCode.KEY_Q
-        oRoot.Add(oItem)
-        COptions.ActiveHotKey = True
+    Private Declare Function XOpenDisplay Lib "libX11" (ByVal name As IntPtr) As IntPtr
+    Private Declare Function XKeysymToKeycode Lib "libX11" (ByVal display As IntPtr, ByVal keysym As IntPtr) As Byte
+    Private Declare Function XFlush Lib "libX11" (ByVal display As IntPtr) As Integer
+    Private Declare Function XTestFakeKeyEvent Lib "libXtst.so.6" (ByVal display As IntPtr, ByVal keycode As Integer, ByVal isPress As Integer, ByVal delay As IntPtr) As Integer
 
-        Using f As New System.Windows.Forms.Form()
-            Dim oHotKeys As New ProcessGlobalHotKey(oRoot, f)
-            oHotKeys.RegisterAll()
-            Try
-                ' The ids are those the stand-in of RegisterHotKey gave; WM_HOTKEY carries them.
-                Dim dRegistered As IDictionary = CType(GetType(ProcessGlobalHotKey).GetField("m_RegisteredHotKeys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oHotKeys), IDictionary)
-                Assert.Equal(1, dRegistered.Count)
-                For Each nId As Short In dRegistered.Keys
-                    Assert.Same(oItem, oHotKeys.RetrieveItem(nId))
-                    Dim oEntry As Object = dRegistered(nId)
-                    Assert.Equal(System.Windows.Forms.Keys.Q, oEntry.GetType().GetProperty("Hotkey").GetValue(oEntry, Nothing))
-                    Assert.Equal(GlobalHotKey.KeyModifiers.SHIFT_CONTROL_ALT, oEntry.GetType().GetProperty("Modifiers").GetValue(oEntry, Nothing))
-                Next
-            Finally
-                oHotKeys.UnregisterAll()
-            End Try
+    ''' <summary>
+    ''' Ctrl+H pressed on the X display, as a user presses it; then the UI thread runs for up to
+    ''' three seconds or until the file is there.
+    ''' </summary>
+    Private Function PressCtrlH(ByVal sProof As String) As Boolean
+        Dim pDisplay As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim nCtrl As Integer = XKeysymToKeycode(pDisplay, New IntPtr(&HFFE3))
+        Dim nH As Integer = XKeysymToKeycode(pDisplay, New IntPtr(&H68))
+        For Each nKey As Integer In {nCtrl, nH, -nH, -nCtrl}
+            XTestFakeKeyEvent(pDisplay, Math.Abs(nKey), If(nKey > 0, 1, 0), IntPtr.Zero)
+        Next
+        XFlush(pDisplay)
+        For i As Integer = 1 To 60
+            System.Windows.Forms.Application.DoEvents()
+            If File.Exists(sProof) Then Return True
+            Threading.Thread.Sleep(50)
+        Next
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub HotKeyOfAnItemRunsItUntilTheOptionIsOff()
+        Dim sProgram As String = Path.Combine(m_Dir, "hot.exe")
+        File.WriteAllText(sProgram, "#!/bin/sh" & vbLf & "echo hot > hot.txt" & vbLf)
+        Process.Start("chmod", "+x """ & sProgram & """").WaitForExit()
+        COptions.ActiveHotKey = True
+        ' Ctrl (1) and H (7), as the item's Properties save them.
+        TreeTests.LoadMain("<start><files><files name=""Tools""><file name=""Hot""><path>" & sProgram & "</path>" &
+            "<HotKey>1</HotKey><HotKeyModifier>1</HotKeyModifier><HotKeyCode>7</HotKeyCode></file></files></files></start>")
+        Dim sProof As String = Path.Combine(m_Dir, "hot.txt")
+
+        Assert.True(PressCtrlH(sProof))
+
+        File.Delete(sProof)
+        Using f As New frmOption()
+            f.Show()
+            f.chkActiveHotKey.Checked = False
+            f.btnOK.PerformClick()
         End Using
+        Assert.False(PressCtrlH(sProof))
     End Sub
 
     <Fact>
