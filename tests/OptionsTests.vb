@@ -1,6 +1,5 @@
 Imports System.Globalization
 Imports System.IO
-Imports System.Reflection
 Imports peldeVio.Controller
 Imports peldeVio.Data.Config
 Imports peldeVio.Data.Mnu
@@ -130,8 +129,7 @@ Public Class OptionsTests
     <Fact>
     Public Sub HotKeyOfAnItemRunsItUntilTheOptionIsOff()
         Dim sProgram As String = Path.Combine(m_Dir, "hot.exe")
-        File.WriteAllText(sProgram, "#!/bin/sh" & vbLf & "echo hot > hot.txt" & vbLf)
-        Process.Start("chmod", "+x """ & sProgram & """").WaitForExit()
+        WriteScript(sProgram, "echo hot > hot.txt")
         COptions.ActiveHotKey = True
         ' Ctrl (1) and H (7), as the item's Properties save them.
         TreeTests.LoadMain("<start><files><files name=""Tools""><file name=""Hot""><path>" & sProgram & "</path>" &

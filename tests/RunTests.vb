@@ -16,8 +16,7 @@ Public Class RunTests
     Private Function MakeProgram(ByVal name As String) As String
         Directory.CreateDirectory(m_Dir)
         Dim sPath As String = Path.Combine(m_Dir, name & ".exe")
-        File.WriteAllText(sPath, "#!/bin/sh" & vbLf & "echo ""$@"" > " & name & ".txt" & vbLf)
-        Process.Start("chmod", "+x """ & sPath & """").WaitForExit()
+        WriteScript(sPath, "echo ""$@"" > " & name & ".txt")
         Return sPath
     End Function
 

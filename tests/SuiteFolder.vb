@@ -15,4 +15,12 @@ Friend Module SuiteFolder
         Return sSuite
     End Function
 
+    ''' <summary>
+    ''' An executable shell script at sPath that runs the one command line.
+    ''' </summary>
+    Friend Sub WriteScript(ByVal sPath As String, ByVal sCommand As String)
+        File.WriteAllText(sPath, "#!/bin/sh" & vbLf & sCommand & vbLf)
+        Process.Start("chmod", "+x """ & sPath & """").WaitForExit()
+    End Sub
+
 End Module

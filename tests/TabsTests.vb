@@ -133,8 +133,7 @@ Public Class TabsTests
         Dim sBin As String = Path.Combine(Path.GetTempPath(), "peldeVio-opener-" & Guid.NewGuid.ToString("N"))
         Dim sOpened As String = Path.Combine(sBin, "opened.txt")
         Directory.CreateDirectory(sBin)
-        File.WriteAllText(Path.Combine(sBin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" >> """ & sOpened & """" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(sBin, "xdg-open") & """").WaitForExit()
+        WriteScript(Path.Combine(sBin, "xdg-open"), "echo ""$@"" >> """ & sOpened & """")
         Dim sPath As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", sBin & ":" & sPath)
         Try
