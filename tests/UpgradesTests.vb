@@ -178,4 +178,22 @@ Public Class UpgradesTests
         Assert.Equal(Utility.Message.ExpandCtrlChars(MyResources.MSG_ONE_UPGRADE_AVAILABLE), ClickNextNotice(False))
     End Sub
 
+    <Fact>
+    Public Sub NoticesFromTwoThreadsAtOnceAreAllQueued()
+        ' As a check thread and the UI thread notify at the same time, many times over
+        Dim aWindows As NotifyWindow() = {NotifyQueuer.GetWindowTemplate("a"), NotifyQueuer.GetWindowTemplate("b")}
+        Dim oGo As New ManualResetEvent(False)
+        Dim aTasks As Task() = aWindows.Select(Function(nw) Task.Factory.StartNew(Sub()
+                                                                                        oGo.WaitOne()
+                                                                                        For i As Integer = 1 To 5000
+                                                                                            NotifyQueuer.Notify(nw)
+                                                                                        Next
+                                                                                    End Sub, TaskCreationOptions.LongRunning)).ToArray()
+        oGo.Set()
+        Task.WaitAll(aTasks)
+
+        Assert.Equal({5000, 5000}, aWindows.Select(Function(nw) m_Notices.Where(Function(x) x Is nw).Count()))
+        m_Notices.Clear()
+    End Sub
+
 End Class

@@ -53,6 +53,8 @@ Public Class NotifyQueuer
     Private Shared Sub m_UI_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles m_UI.Shown
         m_UI.Hide()
         m_IsQueueStarted = True
+        ' The form's handle exists now, so the worker shows the notices queued so far.
+        m_WakeUpEvent.Set()
     End Sub
 
     Public Shared Sub OnStart()
@@ -66,9 +68,6 @@ Public Class NotifyQueuer
                 m_UI.Visible = False
                 ShowUI()
             End If
-            ' Set before the worker starts so any notices queued earlier are shown on its first
-            ' pass.
-            m_WakeUpEvent.Set()
             m_WorkThread = New Thread(AddressOf thProcessQueue)
             m_WorkThread.IsBackground = True
             m_WorkThread.Start()
@@ -79,23 +78,28 @@ Public Class NotifyQueuer
         'Mainloop
         While True
             m_WakeUpEvent.WaitOne()
+            ' Reset before the queue is read, so a Notify during this pass wakes the next one.
+            m_WakeUpEvent.Reset()
             While m_NotifyQueue.Count <> 0
                 Dim nw As NotifyWindow
-                nw = m_NotifyQueue.Dequeue
+                SyncLock m_NotifyQueue
+                    nw = m_NotifyQueue.Dequeue
+                End SyncLock
                 thWinNotify(nw)
                 ' Blocks until nw_FormClosed fires for the notice just shown, so the next notice
                 ' appears only after this one closes.
                 m_CloseWinEvent.Reset()
                 m_CloseWinEvent.WaitOne()
             End While
-            m_WakeUpEvent.Reset()
         End While
     End Sub
 
     Public Shared Sub Notify(ByVal nw As NotifyWindow)
         ' This handler releases the worker's wait when this notice closes.
         AddHandler nw.FormClosed, AddressOf nw_FormClosed
-        m_NotifyQueue.Enqueue(nw)
+        SyncLock m_NotifyQueue
+            m_NotifyQueue.Enqueue(nw)
+        End SyncLock
 
         If m_IsQueueStarted Then
             m_WakeUpEvent.Set()
