@@ -27,6 +27,11 @@ Public Class UpgradesController
         ' Only one check runs at a time. A second request only gets a notice.
         If m_IsUpgradePending = False Then
 
+            ' Set before the thread starts, so that a second request right after this one is refused
+            SyncLock m_UpgradePendingLock
+                m_IsUpgradePending = True
+            End SyncLock
+
             ' Set parameters as local variables
             m_MenuTree = MenuTree
             ' In manual mode the user is also told when no upgrades are found.
@@ -57,11 +62,6 @@ Public Class UpgradesController
     ''' </summary>
     Public Shared Sub thOnStart()
         Try
-
-            ' Set if a thread is already working
-            SyncLock m_UpgradePendingLock
-                m_IsUpgradePending = True
-            End SyncLock
 
             ' Start check
             Call thChekUpdate()
@@ -429,28 +429,28 @@ Public Class UpgradesController
     ''' and the check then finds no upgrades.
     ''' </summary>
     Private Shared Sub UnZipList(ByVal sZipFileName As String, ByVal sXMLFileName As String)
-        Dim s As ZipInputStream = New ZipInputStream(File.OpenRead(sZipFileName))
+        Using s As ZipInputStream = New ZipInputStream(File.OpenRead(sZipFileName))
 
-        Dim theEntry As ZipEntry
+            Dim theEntry As ZipEntry
 
-        theEntry = s.GetNextEntry()
-        If theEntry IsNot Nothing Then
+            theEntry = s.GetNextEntry()
+            If theEntry IsNot Nothing Then
 
-            Using streamWriter As FileStream = File.Create(sXMLFileName)
-                Dim size As Integer = 2048
-                Dim data(2047) As Byte
-                While True
-                    ' Read returns 0 at the end of the entry, which ends the copy.
-                    size = s.Read(data, 0, data.Length)
-                    If size > 0 Then
-                        streamWriter.Write(data, 0, size)
-                    Else
-                        Exit While
-                    End If
-                End While
-            End Using
-        End If
-        s.Close()
+                Using streamWriter As FileStream = File.Create(sXMLFileName)
+                    Dim size As Integer = 2048
+                    Dim data(2047) As Byte
+                    While True
+                        ' Read returns 0 at the end of the entry, which ends the copy.
+                        size = s.Read(data, 0, data.Length)
+                        If size > 0 Then
+                            streamWriter.Write(data, 0, size)
+                        Else
+                            Exit While
+                        End If
+                    End While
+                End Using
+            End If
+        End Using
 
     End Sub
 
