@@ -100,7 +100,7 @@ Namespace Controller
                 sPath = sPath.Remove(sPath.Length - 1, 1)
             End If
 
-            Return GetPathOfSubstitutedDrive(sDrive).ToLower = sPath.ToLower
+            Return GetPathOfSubstitutedDrive(sDrive).TrimEnd("\"c).ToLower = sPath.ToLower
         End Function
 
         Private Shared Function GetPathOfSubstitutedDrive(ByVal sPath As String) As String
