@@ -30,21 +30,24 @@ Namespace Controller
         End Sub
 
         Public Sub OnStop()
-            For Each item As MenuItem In m_ItemList
-                Try
-                    ShortCuts.DeleteShortCut(System.Environment.SpecialFolder.DesktopDirectory, item.Text)
-                Catch ex As Exception
-                End Try
-            Next
-            m_ItemList.Clear()
+            ' Waits for the start's thread, so that no item is added while the lists are read
+            SyncLock m_ItemList
+                For Each item As MenuItem In m_ItemList
+                    Try
+                        ShortCuts.DeleteShortCut(System.Environment.SpecialFolder.DesktopDirectory, item.Text)
+                    Catch ex As Exception
+                    End Try
+                Next
+                m_ItemList.Clear()
 
-            For Each item As MenuItem In m_ItemListSendTo
-                Try
-                    ShortCuts.DeleteShortCut(System.Environment.SpecialFolder.SendTo, item.Text)
-                Catch ex As Exception
-                End Try
-            Next
-            m_ItemListSendTo.Clear()
+                For Each item As MenuItem In m_ItemListSendTo
+                    Try
+                        ShortCuts.DeleteShortCut(System.Environment.SpecialFolder.SendTo, item.Text)
+                    Catch ex As Exception
+                    End Try
+                Next
+                m_ItemListSendTo.Clear()
+            End SyncLock
         End Sub
 
         Public Sub Add(ByVal nSpecialFolder As System.Environment.SpecialFolder, ByVal item As MenuItem)
@@ -90,8 +93,10 @@ Namespace Controller
 
 
         Private Sub thOnStart()
-            OnStop()
-            m_MenuTree.Explore(0, Me)
+            SyncLock m_ItemList
+                OnStop()
+                m_MenuTree.Explore(0, Me)
+            End SyncLock
         End Sub
 
 #Region "Implements IMenuExplorer"
