@@ -75,4 +75,29 @@ Public Class IniFileTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Two threads read the key lists of two sections of one file at once; here a thousand reads on
+    ''' each side are enough to catch one list taken while the other is read.
+    ''' </summary>
+    <Fact>
+    Public Sub GetKeysOfTwoSectionsOnTwoThreadsReturnsEachItsOwnKeys()
+        File.WriteAllText(IniPath(), "[Associations]" & vbCrLf & "txt=notepad" & vbCrLf & "doc=writer" & vbCrLf & "[Subst Drives]" & vbCrLf & "X=prisania\Documents" & vbCrLf)
+        Dim oIni As New IniFile(IniPath())
+        Dim lWrong As New Concurrent.ConcurrentBag(Of String)
+        Dim oThread As New Threading.Thread(
+            Sub()
+                For n As Integer = 1 To 1000
+                    Dim sDrives As String = String.Join(",", oIni.GetKeys("Subst Drives"))
+                    If sDrives <> "X" Then lWrong.Add(sDrives)
+                Next
+            End Sub)
+        oThread.Start()
+        For n As Integer = 1 To 1000
+            Dim sTypes As String = String.Join(",", oIni.GetKeys("Associations"))
+            If sTypes <> "txt,doc" Then lWrong.Add(sTypes)
+        Next
+        oThread.Join()
+        Assert.Empty(lWrong)
+    End Sub
+
 End Class

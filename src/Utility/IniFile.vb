@@ -111,7 +111,7 @@ Namespace Utility
 						Dim sVals() As String = Split(sValue, ",")
 						Return New Date(CInt(sVals(0)), CInt(sVals(1)), CInt(sVals(2)), CInt(sVals(3)), CInt(sVals(4)), CInt(sVals(5)))
 					Catch ex As Exception
-						Return Nothing
+						Return dDefault
 					End Try
 				End Get
 			End Property
@@ -139,21 +139,21 @@ Namespace Utility
 			Public Function GetKeys(ByVal Application As String) As List(Of String)
 				Dim lsList As New List(Of String)
 
-				' The 20000-character buffer is allocated once and reused. A longer list of key
-				' names comes back truncated.
-				If Len(sBuffer) = 0 Then
-					sBuffer = Space$(20000)
-				End If
-
 				Dim nLen As Integer
+				Dim sKeys() As String
 				SyncLock (oLockObject)
+					' The 20000-character buffer is allocated once and reused, so it is filled and
+					' read under the lock. A longer list of key names comes back truncated.
+					If Len(sBuffer) = 0 Then
+						sBuffer = Space$(20000)
+					End If
+
 					' A null key name makes the API return every key name in the section, each
 					' ending with a null character.
 					nLen = GetPrivateProfileString(Application, vbNullString, "", sBuffer, Len(sBuffer), smFileName)
+					sKeys = Split(Mid(sBuffer, 1, nLen), vbNullChar)
 				End SyncLock
 
-				Dim sKeys() As String
-				sKeys = Split(Mid(sBuffer, 1, nLen), vbNullChar)
 				Dim nKey As Integer
 				For nKey = LBound(sKeys) To UBound(sKeys)
 					' Skips the empty entries produced by the trailing null terminators.
