@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -148,6 +149,38 @@ Public Class TabsTests
             Assert.False(Utility.Shell.ExecuteProcess("", "", ""))
         Finally
             Environment.SetEnvironmentVariable("PATH", sPath)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A drag of the window is a non-client press, a move of the window (which Mono does not tell
+    ''' the form) and a non-client mouse move. Under Xvfb the working area is the whole screen at
+    ''' 0,0; Mono keeps a screen's working area in its field workarea, set here to the one that a
+    ''' taskbar on the left and one on top leave.
+    ''' </summary>
+    <Fact>
+    Public Sub DraggedWindowSnapsToTheEdgesOfTheWorkingArea()
+        Dim oScreen As Screen = Screen.FromControl(m_Form)
+        Dim oArea As FieldInfo = GetType(Screen).GetField("workarea", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim rOld As Rectangle = oScreen.WorkingArea
+        Dim pOld As Point = m_Form.Location
+        Dim rArea As New Rectangle(100, 50, 900, 700)
+        Dim oWndProc As MethodInfo = GetType(Form).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim DropAt = Function(p As Point) As Point
+                         m_Form.Location = p
+                         For Each nMsg As Integer In {&HA1, &H46, &HA0}
+                             oWndProc.Invoke(m_Form, {System.Windows.Forms.Message.Create(m_Form.Handle, nMsg, IntPtr.Zero, IntPtr.Zero)})
+                         Next
+                         Return m_Form.Location
+                     End Function
+        oArea.SetValue(oScreen, rArea)
+        Try
+            m_Form.DockEnabled = True
+            Assert.Equal(rArea.Location, DropAt(rArea.Location + New Size(1, 1)))
+            Assert.Equal(New Point(rArea.Right - m_Form.Width, rArea.Bottom - m_Form.Height), DropAt(New Point(rArea.Right - m_Form.Width - 1, rArea.Bottom - m_Form.Height - 1)))
+        Finally
+            oArea.SetValue(oScreen, rOld)
+            m_Form.Location = pOld
         End Try
     End Sub
 

@@ -83,32 +83,35 @@ Namespace Utility.Window
 
                 Dim iScreenWidth As Integer = Screen.FromControl(Me).WorkingArea.Width
                 Dim iScreenHeight As Integer = Screen.FromControl(Me).WorkingArea.Height
+                ' The working area need not start at 0,0: a taskbar on the left or top, or a
+                ' second monitor, moves its origin.
+                Dim oOrigin As Point = Screen.FromControl(Me).WorkingArea.Location
                 ' Division gives a fraction that is rounded on assignment, so 1366 at 10 percent
                 ' gives 136.6, stored as 137.
                 Dim iRenderedDockWidth As Integer = iScreenWidth * m_DockBorderPercentage / 100
                 Dim iRenderedDockHeight As Integer = iScreenHeight * m_DockBorderPercentage / 100
 
                 ' Right
-                If Me.Location.X > iScreenWidth - Me.Width - iRenderedDockWidth Then
-                    Me.Left = iScreenWidth - Me.Width
+                If Me.Location.X > oOrigin.X + iScreenWidth - Me.Width - iRenderedDockWidth Then
+                    Me.Left = oOrigin.X + iScreenWidth - Me.Width
                     m_FormIsDocked = True
                 End If
                 ' Left
-                If Me.Location.X < iRenderedDockWidth Then
+                If Me.Location.X < oOrigin.X + iRenderedDockWidth Then
                     ' If both the right and left tests pass, this assignment runs last and wins.
-                    Me.Left = 0
+                    Me.Left = oOrigin.X
                     m_FormIsDocked = True
                 End If
                 ' Top
-                If Me.Top < iRenderedDockHeight Then
-                    Me.Top = 0
+                If Me.Top < oOrigin.Y + iRenderedDockHeight Then
+                    Me.Top = oOrigin.Y
                     m_FormIsDocked = True
                 End If
                 ' Bottom
-                If Me.Location.Y > iScreenHeight - Me.Height - iRenderedDockHeight Then
+                If Me.Location.Y > oOrigin.Y + iScreenHeight - Me.Height - iRenderedDockHeight Then
                     ' Max keeps the top edge on screen when the form is taller than the working
                     ' area.
-                    Me.Top = Math.Max(0, iScreenHeight - Me.Height)
+                    Me.Top = oOrigin.Y + Math.Max(0, iScreenHeight - Me.Height)
                     m_FormIsDocked = True
                 End If
             End If
