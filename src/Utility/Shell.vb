@@ -48,14 +48,17 @@ Namespace Utility
 				processInfo.WorkingDirectory = WorkDir
 				processInfo.Arguments = Parameter
 
-				Select Case WindowState
-					Case FormWindowState.Normal
-						processInfo.WindowStyle = ProcessWindowStyle.Normal
-					Case FormWindowState.Minimized
-						processInfo.WindowStyle = ProcessWindowStyle.Minimized
-					Case FormWindowState.Maximized
-						processInfo.WindowStyle = ProcessWindowStyle.Maximized
-				End Select
+				' A window style other than Normal, such as Hidden, is kept whatever the window state.
+				If ProcessWindowStyle = ProcessWindowStyle.Normal Then
+					Select Case WindowState
+						Case FormWindowState.Normal
+							processInfo.WindowStyle = ProcessWindowStyle.Normal
+						Case FormWindowState.Minimized
+							processInfo.WindowStyle = ProcessWindowStyle.Minimized
+						Case FormWindowState.Maximized
+							processInfo.WindowStyle = ProcessWindowStyle.Maximized
+					End Select
+				End If
 
 				' Under Mono a program's name may not hold "\" (Mono reads each one as a folder), and
 				' shell execute never runs the desktop's opener. A .NET program or a script of such a
