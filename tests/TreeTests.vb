@@ -222,6 +222,30 @@ Public Class TreeTests
         Assert.Empty(oCat.Nodes)
     End Sub
 
+    ''' <summary>
+    ''' A node dragged over a gap between nodes, out of the tree, and in again at the same gap.
+    ''' </summary>
+    <Fact>
+    Public Sub DragBackAtTheSameGapIsAllowedAgain()
+        Dim oDragged As TreeNode = AddProgram(AddCategory(Root(), "DragFrom"), "Dragged")
+        Dim oTarget As TreeNode = AddCategory(Root(), "DragTo")
+        oTarget.EnsureVisible()
+        Dim pGap As Point = m_Tree.PointToScreen(New Point(oTarget.Bounds.X + 2, oTarget.Bounds.Bottom - 2))
+        Dim oData As New DataObject(oDragged)
+        m_Tree.TrackerEnabled = True
+        Try
+            For Each sDrag As String In {"first", "second"}
+                Dim e As New DragEventArgs(oData, 0, pGap.X, pGap.Y, DragDropEffects.Move, DragDropEffects.None)
+                Run(m_Tree, "OnDragEnter", e)
+                Run(m_Tree, "OnDragOver", e)
+                Assert.True(e.Effect = DragDropEffects.Move, sDrag & " drag")
+                Run(m_Tree, "OnDragLeave", EventArgs.Empty)
+            Next
+        Finally
+            m_Tree.TrackerEnabled = False
+        End Try
+    End Sub
+
     <Fact>
     Public Sub HiddenTabsComeBackInTheirPlace()
         Dim oTabs As TabControl = m_Form.TabControl1

@@ -408,6 +408,7 @@ Partial Public Class TreeViewEx
             Dim tevn As New DrawTreeNodeEventArgs(Me.CreateGraphics, node, node.Bounds, state)
 
             DrawTheNode(tevn)
+            tevn.Graphics.Dispose()
         End Sub
 
         Private Sub DrawClassicNode(ByVal e As DrawTreeNodeEventArgs, ByVal eNodeInfo As NodeInfoEventArg)
@@ -574,6 +575,8 @@ Partial Public Class TreeViewEx
 
         Private Sub dragStart()
             Me.m_DragPending = True
+            ' A new drag starts with no last position, so its first DragOver raises DragOverEx.
+            Me.m_prevNodeTuple = Nothing
 
             ' No tooltip is shown while an item is dragged over the tree.
             ToolTipClear()
