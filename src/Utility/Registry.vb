@@ -9,16 +9,16 @@ Public Class Registry
   Const NERR_Success As UInt32 = 0
   Const REG_NONE As Int32 = 0 ' No value type
   ' advapi.dll
-  Private Declare Function RegOpenKey Lib "advapi32.dll" Alias "RegOpenKeyA" (ByVal hKey As Int32, ByVal lpSubKey As String, ByRef phkResult As Int32) As Int32
-  Private Declare Function RegCloseKey Lib "advapi32.dll" (ByVal hKey As Int32) As Int32
+  Private Declare Function RegOpenKey Lib "advapi32.dll" Alias "RegOpenKeyA" (ByVal hKey As IntPtr, ByVal lpSubKey As String, ByRef phkResult As IntPtr) As Int32
+  Private Declare Function RegCloseKey Lib "advapi32.dll" (ByVal hKey As IntPtr) As Int32
 
-  Private Declare Function RegSetValueEx Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As Int32, ByVal lpValueName As String, ByVal Reserved As Int32, ByVal dwType As Int32, ByVal lpData As String, ByVal cbData As Int32) As Int32
+  Private Declare Function RegSetValueEx Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As IntPtr, ByVal lpValueName As String, ByVal Reserved As Int32, ByVal dwType As Int32, ByVal lpData As String, ByVal cbData As Int32) As Int32
 
   ' Ecrit une valeur de type REG_NONE
   Public Shared Sub SetValue_REG_NONE(ByVal sFullKey As String, ByVal ValueName As String)
     ' Writes an empty value of type REG_NONE through the Win32 API. A failure to open the key or
     ' to write is silently ignored.
-    Dim hKey As Integer = 0
+    Dim hKey As IntPtr = IntPtr.Zero
     Dim bOK As Boolean = True
     Dim hMainKey As Integer
     ' The root is chosen by prefix, long or short form. For example, "HKLM\Software\X" opens
@@ -47,7 +47,8 @@ Public Class Registry
       strKey = sFullKey
     End If
     Dim Ret As Integer
-    Ret = RegOpenKey(hMainKey, strKey, hKey)
+    ' A root key handle is sign-extended to the pointer size, as Windows defines it.
+    Ret = RegOpenKey(New IntPtr(hMainKey), strKey, hKey)
     If Ret = NERR_Success Then
       ' Null data with a length of zero gives a value with no bytes.
       Call RegSetValueEx(hKey, ValueName, 0, REG_NONE, Nothing, 0)
@@ -85,6 +86,8 @@ Public Class Registry
       keySubSource = keySource.OpenSubKey(sSubKey)
       keySubDestination = keyDestination.CreateSubKey(sSubKey)
       CopyTree(keySubSource, keySubDestination)
+      keySubSource.Close()
+      keySubDestination.Close()
     Next
   End Sub
   ' Copy all values (recursive). Overload
@@ -95,21 +98,30 @@ Public Class Registry
     ' Both keys are opened, not created, so the destination must already exist. A missing key
     ' gives Nothing.
     keyDestination = GetRegistryKey(sKeyDestination, True)
-    CopyTree(keySource, keyDestination)
-    keySource.Close()
-    keyDestination.Close()
+    Try
+      CopyTree(keySource, keyDestination)
+    Finally
+      keySource.Close()
+      keyDestination.Close()
+    End Try
   End Sub
   Public Shared Sub CopyTree(ByVal sKeySource As String, ByVal KeyDestination As Microsoft.Win32.RegistryKey)
     Dim keySource As Microsoft.Win32.RegistryKey
     keySource = GetRegistryKey(sKeySource)
-    CopyTree(keySource, KeyDestination)
-    keySource.Close()
+    Try
+      CopyTree(keySource, KeyDestination)
+    Finally
+      keySource.Close()
+    End Try
   End Sub
   Public Shared Sub CopyTree(ByVal KeySource As Microsoft.Win32.RegistryKey, ByVal sKeyDestination As String)
     Dim keyDestination As Microsoft.Win32.RegistryKey
     keyDestination = GetRegistryKey(sKeyDestination, True)
-    CopyTree(KeySource, keyDestination)
-    keyDestination.Close()
+    Try
+      CopyTree(KeySource, keyDestination)
+    Finally
+      keyDestination.Close()
+    End Try
   End Sub
   ' Retourne toujours une valeur string
   Public Shared Function NvlGetValue(ByVal key As Microsoft.Win32.RegistryKey, ByVal name As String) As String
