@@ -23,7 +23,7 @@ Namespace Utility
                 Dim iniDossier As New IniFile(sDesktopFile)
 
                 ' Line breaks are replaced because an ini value must fit on one line.
-                iniDossier(".ShellClassInfo", "InfoTip") = InfoTip.Replace(vbCrLf, " ").Replace(vbCr, " ")
+                iniDossier(".ShellClassInfo", "InfoTip") = InfoTip.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
 
                 iniDossier(".ShellClassInfo", "IconFile") = IconFile
                 ' Index 0 is the first icon in IconFile.

@@ -213,7 +213,9 @@ Partial Public Class IconExtractor
             If Environment.OSVersion.Version.Major <= 5 Then
                 ' On OS major version 5 or lower, the colour image is redrawn at 16x16, 24 bits,
                 ' without alpha. BitCount then becomes 24.
-                bmColor = CopyBitmap(bmColor, 16)
+                Dim bmOriginal As Bitmap = bmColor
+                bmColor = CopyBitmap(bmOriginal, 16)
+                bmOriginal.Dispose()
             End If
             Dim bmMask As Bitmap = Image.FromHbitmap(info.hbmMask)
 
@@ -224,6 +226,8 @@ Partial Public Class IconExtractor
             ' The icon file is built first and then loaded back from disk. An existing file at
             ' icoFileName gets written over.
             BuildIconFile(bmColor, bmMask, icoFileName)
+            bmColor.Dispose()
+            bmMask.Dispose()
             Return New Icon(icoFileName)
         End If
         Return Nothing
@@ -270,7 +274,7 @@ Partial Public Class IconExtractor
         iHead.Entries(0).BytesInRes = CType(iImage.Header.biSize + iImage.Colors.Length * RGBQUAD.Size + iImage.XOR.Length + iImage.AND.Length, UInt32)
 
 
-        Using writer = New BinaryWriter(File.OpenWrite(filename))
+        Using writer = New BinaryWriter(File.Create(filename))
             iHead.Save(writer)
             iImage.Save(writer)
             writer.Close()
@@ -334,6 +338,7 @@ Partial Public Class IconExtractor
         Graphic.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         Graphic.DrawImage(img, X, Y, Width, Height)
         Graphic.Flush()
+        Graphic.Dispose()
         ' Icon.FromHandle does not take ownership, so the HICON from GetHicon lives until
         ' DestroyIcon is called on it.
         Return System.Drawing.Icon.FromHandle(Bitmap.GetHicon())
@@ -347,6 +352,7 @@ Partial Public Class IconExtractor
         Graphic.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         Graphic.DrawIcon(Icon, Rectangle)
         Graphic.Flush()
+        Graphic.Dispose()
         Return Bitmap
     End Function
 
@@ -359,6 +365,7 @@ Partial Public Class IconExtractor
         graphic.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         graphic.DrawImage(Bitmap, destRect)
         graphic.Flush()
+        graphic.Dispose()
         Return newBitmap
     End Function
 End Class

@@ -15,7 +15,7 @@ Namespace Utility
 				WriteLineLog(BuildErrorMsg(ex) & "\§UIMessage : " & message)
 				message &= "\§Do you want more info?"
 				' DefaultButton2 makes No the default, so pressing Enter skips the details.
-				If MsgBox(ExpandCtrlChars(message), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.Yes Then
+				If MsgBox(ExpandCtrlChars(message), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.Yes Then
 					Dim sMsg As String = ExpandCtrlChars(ex.Message & "\§\§Trace:\§" & ex.StackTrace)
 					MessageBox.Show(Nothing, sMsg, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 				End If
@@ -101,7 +101,7 @@ Namespace Utility
 				If Not String.IsNullOrEmpty(ToolTipText) AndAlso ToolTipText.Length > nMaxCharsPerLine Then
 					Dim sSplitted As String = Nothing
 					Dim sLine As String = Nothing
-					For Each sCurrentLine As String In ToolTipText.Split(vbNewLine)
+					For Each sCurrentLine As String In ToolTipText.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)
 						For Each sParola As String In sCurrentLine.Split(" ")
 							sLine &= sParola & " "
 							' The break comes after the word that pushes the line past the limit,
@@ -112,10 +112,11 @@ Namespace Utility
 								sLine = ""
 							End If
 						Next
-						sSplitted &= sLine
+						' Each line of the text ends with a line break, unless a wrap has just put one there.
+						If sLine <> "" Then sSplitted &= sLine & vbNewLine
 						sLine = ""
 					Next
-					Return sSplitted
+					Return Left(sSplitted, Len(sSplitted) - Len(vbNewLine))
 				Else
 					Return ToolTipText
 				End If

@@ -194,6 +194,7 @@ Namespace Utility.Window
                     End Using
 
                     BrushFront.Dispose()
+                    FolderFont.Dispose()
                     ' The fill also covers the row header, so it is redrawn here without the
                     ' selection background. Mono would paint a hidden one too.
                     If RowHeadersVisible Then e.PaintHeader(False)

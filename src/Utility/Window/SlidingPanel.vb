@@ -49,7 +49,8 @@ Namespace Utility.Window
 			Const GRIP_SIZE As Integer = 2
 
 			Dim ct As New ProfessionalColorTable
-			Dim r As Rectangle = e.ClipRectangle
+			' The whole splitter, not the clip, so a partial repaint draws the same gradient and grips.
+			Dim r As Rectangle = Splitter.ClientRectangle
 
 			If r.Width > 0 AndAlso r.Height > 0 Then
 				Dim g As Graphics = e.Graphics
