@@ -76,6 +76,16 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub FirstLayoutRestoreKeepsTheDesignerSize()
+        Using f As New System.Windows.Forms.Form()
+            f.Name = "frmNoLayout"
+            f.ClientSize = New Drawing.Size(300, 200)
+            COptions.RestoreLayout(f)
+            Assert.Equal(New Drawing.Size(300, 200), f.ClientSize)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub VirtualDrivesAreWrittenToTheBatchFiles()
         Dim sData As String = Path.Combine(m_Dir, "data")
         COptions.SubstPath("X") = "prisania\Documents"

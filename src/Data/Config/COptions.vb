@@ -735,10 +735,10 @@ Public Class COptions
         ' applied.
         Try
             ' The restored size is never smaller than the form's MinimumSize, and a missing key
-            ' gives exactly that minimum.
+            ' keeps the current client size, so the designer size stays on first run.
             Dim newsz As New Size( _
-                Math.Max(oIniFile.KeyInt(f.Name & ":$Layout", "Width", f.MinimumSize.Width), f.MinimumSize.Width), _
-                Math.Max(oIniFile.KeyInt(f.Name & ":$Layout", "Height", f.MinimumSize.Height), f.MinimumSize.Height))
+                Math.Max(oIniFile.KeyInt(f.Name & ":$Layout", "Width", f.ClientSize.Width), f.MinimumSize.Width), _
+                Math.Max(oIniFile.KeyInt(f.Name & ":$Layout", "Height", f.ClientSize.Height), f.MinimumSize.Height))
             Dim newpt As New Point( _
                 oIniFile.KeyInt(f.Name & ":$Layout", "Left", 0), _
                 oIniFile.KeyInt(f.Name & ":$Layout", "Top", 0))
