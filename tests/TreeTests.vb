@@ -278,6 +278,23 @@ Public Class TreeTests
     End Sub
 
     <Fact>
+    Public Sub CategoryCloneAndCopyKeepTheirOwnChildren()
+        Dim oFolder As New MenuNode("Folder")
+        oFolder.Add(New MenuSeparator())
+        Dim oClone As MenuNode = CType(oFolder.Clone(), MenuNode)
+        oClone.Add(New MenuSeparator())
+        Assert.Equal(1, oFolder.Child.Count)
+
+        Dim oTarget As New MenuNode("Target")
+        Dim sChanged As New List(Of String)
+        AddHandler oTarget.PropertyChanged, Sub(sender, e) sChanged.Add(e.PropertyName)
+        oTarget.Copy(oClone)
+        Assert.Contains("Child", sChanged)
+        oTarget.ChildClear()
+        Assert.Equal(2, oClone.Child.Count)
+    End Sub
+
+    <Fact>
     Public Sub GroupDialogShowsOnlyTheLinksOfTheLastGroup()
         Dim oFirst As New MenuGroupSoftware("First")
         oFirst.LinksAdd("a.exe")

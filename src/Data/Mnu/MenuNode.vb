@@ -24,8 +24,8 @@ Namespace Data.Mnu
 #Region "Properties" ' *******************************************************
 
     ''' <summary>
-    ''' Read-only view over m_List. Changes go through Add, Remove and ChildClear, which raise
-    ''' "Child".
+    ''' Read-only view over m_List. Changes go through Add, Remove, ChildClear and Copy, which
+    ''' raise "Child".
     ''' </summary>
     Public ReadOnly Property Child() As ReadOnlyCollection(Of MenuComponent)
       Get
@@ -45,7 +45,7 @@ Namespace Data.Mnu
         .IconCachePath = Me.IconCachePath
         .IconSourcePath = Me.IconSourcePath
         .m_Key = Me.m_Key
-        .m_List = Me.m_List
+        .m_List = New List(Of MenuComponent)(Me.m_List)
       End With
       Return oItemClone
     End Function
@@ -91,8 +91,7 @@ Namespace Data.Mnu
           Me.IconCachePath = .IconCachePath
           Me.IconSourcePath = .IconSourcePath
           Me.m_Key = .m_Key
-          Me.m_List = .m_List
-          Me.CheckPropertyChanged("Child", Me.m_List, .m_List)
+          Me.CheckPropertyChanged("Child", Me.m_List, New List(Of MenuComponent)(.m_List))
         End With
       Else
         Throw New ArgumentException("Invalid Type... MenuNode is required")
