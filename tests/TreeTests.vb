@@ -295,6 +295,16 @@ Public Class TreeTests
     End Sub
 
     <Fact>
+    Public Sub ProgramWithoutLinkIsCopiedAndPrinted()
+        Dim oNew As New Data.Mnu.MenuItem("New")
+        oNew.SendTo = True
+        Dim oItem As New Data.Mnu.MenuItem("Old")
+        oItem.Copy(oNew)
+        Assert.True(oItem.SendTo)
+        Assert.Contains("Link: " & vbCrLf, oNew.ToString())
+    End Sub
+
+    <Fact>
     Public Sub GroupDialogShowsOnlyTheLinksOfTheLastGroup()
         Dim oFirst As New MenuGroupSoftware("First")
         oFirst.LinksAdd("a.exe")

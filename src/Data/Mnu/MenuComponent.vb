@@ -751,13 +751,15 @@ Namespace Data.Mnu
         ''' <summary>
         ''' For X-Software this is the executable path with an ".ini" extension, for example
         ''' "X-Foo.exe" becomes "X-Foo.ini". For anything else it is wppConfig.ini in the
-        ''' executable's folder.
+        ''' executable's folder, and an empty string when there is no link.
         ''' </summary>
         Public ReadOnly Property ConfigFileName As String
             Get
                 Dim link_abs = LinkAbsolute
                 If IsXSoftware() Then
                     Return IO.Path.ChangeExtension(link_abs, ".ini")
+                ElseIf String.IsNullOrEmpty(link_abs) Then
+                    Return ""
                 Else
                     Return IO.Path.GetDirectoryName(link_abs) + "\wppConfig.ini"
                 End If
