@@ -747,13 +747,13 @@ Public Class COptions
             f.ClientSize = newsz
             f.Location = newpt
             ' The right and bottom edges are pulled back inside the working area of the form's
-            ' screen. For example, with a working area 1920 wide and a form 800 wide, a saved Left
-            ' of 1500 becomes 1120. Top is floored at 0, but Left is not.
-            If (f.Location.X > (Screen.FromControl(f).WorkingArea.Width - f.Width)) Then
-                f.Left = (Screen.FromControl(f).WorkingArea.Width - f.Width)
+            ' screen. For example, with a working area ending at 1920 and a form 800 wide, a saved
+            ' Left of 1500 becomes 1120. Top is floored at 0, but Left is not.
+            If (f.Location.X > (Screen.FromControl(f).WorkingArea.Right - f.Width)) Then
+                f.Left = (Screen.FromControl(f).WorkingArea.Right - f.Width)
             End If
-            If (f.Location.Y > (Screen.FromControl(f).WorkingArea.Height - f.Height)) Then
-                f.Top = Math.Max(0, (Screen.FromControl(f).WorkingArea.Height - f.Height))
+            If (f.Location.Y > (Screen.FromControl(f).WorkingArea.Bottom - f.Height)) Then
+                f.Top = Math.Max(0, (Screen.FromControl(f).WorkingArea.Bottom - f.Height))
             End If
         Catch ex As Exception
 
@@ -856,12 +856,12 @@ Public Class COptions
     End Property
 
     ''' <summary>
-    ''' SaveMru clears the whole MRU section before writing, so calling it before GetMru has loaded
-    ''' the list erases every stored entry rather than leaving it untouched.
+    ''' SaveMru replaces the whole MRU section with the loaded list. Before GetMru has loaded it,
+    ''' the stored entries are left untouched.
     ''' </summary>
     Public Shared Sub SaveMru()
-        oIniFile.RemoveApplication(SECTION_MRU)
         If Not m_Mru Is Nothing Then
+            oIniFile.RemoveApplication(SECTION_MRU)
             For Each kvp As KeyValuePair(Of String, String) In m_Mru
                 oIniFile(SECTION_MRU, kvp.Key) = kvp.Value
             Next
