@@ -348,7 +348,6 @@ Namespace Data.Mnu
                     Me.HotKeyModifier = .m_HotKeyModifier
                     Me.ActionOnExe = .m_ActionOnExe
                     Me.HideSoftwareMenu = .m_HideSoftwareMenu
-                    Me.IsChanged = .IsChanged
                     Me.WindowState = .m_WindowState
                     Me.ShortcutDesktop = .m_ShortcutDesktop
                     ' This writes into the INI file of this item's link, not only into memory.
@@ -358,6 +357,7 @@ Namespace Data.Mnu
                     Me.SendTo = .SendTo
                     Me.IgnoreUpgradesAlert = .IgnoreUpgradesAlert
                     Me.AssociationsPriority = .AssociationsPriority
+                    Me.IsChanged = .IsChanged
                 End With
             Else
                 Throw New ArgumentException("Invalid Type... MenuItem is required")

@@ -32,7 +32,7 @@ Namespace Data.Mnu
             ' and lower-cased so ".EXE" matches.
             Dim sExt As String = System.IO.Path.GetExtension(sLink).ToLower()
             If Not String.IsNullOrEmpty(sExt) Then
-                If (".exe;.com;.bat".Contains(sExt)) Then
+                If (".exe;.com;.bat;".Contains(sExt & ";")) Then
                     Return MenuLinkType.Executable
                 Else
                     Return MenuLinkType.Document
