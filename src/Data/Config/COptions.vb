@@ -735,10 +735,10 @@ Public Class COptions
         ' applied.
         Try
             ' The restored size is never smaller than the form's MinimumSize, and a missing key
-            ' keeps the current client size, so the designer size stays on first run.
+            ' gives exactly that minimum, or the current client size where no minimum is set.
             Dim newsz As New Size( _
-                Math.Max(oIniFile.KeyInt(f.Name & ":$Layout", "Width", f.ClientSize.Width), f.MinimumSize.Width), _
-                Math.Max(oIniFile.KeyInt(f.Name & ":$Layout", "Height", f.ClientSize.Height), f.MinimumSize.Height))
+                Math.Max(oIniFile.KeyInt(f.Name & ":$Layout", "Width", If(f.MinimumSize.Width = 0, f.ClientSize.Width, f.MinimumSize.Width)), f.MinimumSize.Width), _
+                Math.Max(oIniFile.KeyInt(f.Name & ":$Layout", "Height", If(f.MinimumSize.Height = 0, f.ClientSize.Height, f.MinimumSize.Height)), f.MinimumSize.Height))
             Dim newpt As New Point( _
                 oIniFile.KeyInt(f.Name & ":$Layout", "Left", 0), _
                 oIniFile.KeyInt(f.Name & ":$Layout", "Top", 0))
