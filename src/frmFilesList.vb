@@ -396,9 +396,10 @@ Public Class frmFilesList
 
     Private Sub CreatePackage(ByVal targetName As String, ByVal list As List(Of FileToZip))
         ' File.Create replaces any file already at targetName.
-        Dim ZipStrm As ZipOutputStream = New ZipOutputStream _
-                   (File.Create(targetName))
+        Dim ZipStrm As ZipOutputStream = Nothing
         Try
+            ZipStrm = New ZipOutputStream _
+                   (File.Create(targetName))
             ZipStrm.SetLevel(9)
             ' A VB array bound is the top index, so this buffer holds 4097 bytes.
             Dim Buffer(4096) As Byte
@@ -431,10 +432,12 @@ Public Class frmFilesList
             RepackageNotify(New RePackageEventArgsError(ex, _
                                                         String.Format(MyResources.MSG_ZIP_ERROR, targetName)))
         Finally
-            With ZipStrm
-                .Close()
-                .Dispose()
-            End With
+            If ZipStrm IsNot Nothing Then
+                With ZipStrm
+                    .Close()
+                    .Dispose()
+                End With
+            End If
         End Try
     End Sub
 

@@ -84,9 +84,19 @@ Public Class PackageTests
         Return oList
     End Function
 
-    ''' <summary>Runs a work thread of the form as the form does, keeping the form's thread going.</summary>
+    ''' <summary>
+    ''' Runs a work thread of the form as the form does, keeping the form's thread going. What the
+    ''' thread lets escape (it would end the program) fails the test.
+    ''' </summary>
     Private Shared Sub RunWorker(ByVal oList As frmFilesList, ByVal name As String, ByVal ParamArray args() As Object)
-        Dim th As New Thread(Sub() Run(oList, name, args))
+        Dim oEscaped As Exception = Nothing
+        Dim th As New Thread(Sub()
+                                 Try
+                                     Run(oList, name, args)
+                                 Catch ex As TargetInvocationException
+                                     oEscaped = ex.InnerException
+                                 End Try
+                             End Sub)
         th.Start()
         Dim nEnd As Date = Now.AddSeconds(30)
         While th.IsAlive AndAlso Now < nEnd
@@ -95,6 +105,7 @@ Public Class PackageTests
         End While
         Application.DoEvents()
         Assert.False(th.IsAlive)
+        Assert.Null(oEscaped)
     End Sub
 
     ''' <summary>XInstaller.Install with only this list listening; the notices come back in order.</summary>
@@ -179,6 +190,20 @@ Public Class PackageTests
         Assert.Equal("Pkg", oInstalled.Text)
         Assert.Equal(sFiles(0), oInstalled.Link)
         Assert.Equal("A packaged program", oInstalled.Description)
+    End Sub
+
+    <Fact>
+    Public Sub ExportToATargetThatCannotBeWrittenEndsInAnError()
+        NewSuite("pkg")
+        Write("prisania\Bin\Bad\bad.exe", "bad")
+        Dim oItem As Data.Mnu.MenuItem = AddProgram("Bad", "prisania\Bin\Bad\bad.exe")
+        Dim sZip As String = Path.Combine(Path.GetTempPath(), "pkg-gone-" & Guid.NewGuid.ToString("N"), "Bad.zip")
+
+        Using oList As frmFilesList = StartFilesList(oItem, frmFilesList.Mode.Export)
+            Fld(oList, "m_ZipFileName").SetValue(oList, sZip)
+            RunWorker(oList, "thCreatePackage")
+        End Using
+        Assert.Equal("JobError", m_Notices.Last())
     End Sub
 
     <Fact>
