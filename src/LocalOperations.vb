@@ -30,7 +30,7 @@ Public Class LocalOperations
 			If Not UserChoiceRegKey Is Nothing Then
 				Dim regSecurity As RegistrySecurity = UserChoiceRegKey.GetAccessControl(AccessControlSections.All)
 
-				Dim revoke As RegistryAccessRule = New RegistryAccessRule(user, RegistryRights.FullControl, InheritanceFlags.ContainerInherit, PropagationFlags.InheritOnly Or PropagationFlags.NoPropagateInherit, AccessControlType.Allow)
+				Dim revoke As RegistryAccessRule = New RegistryAccessRule(user, RegistryRights.FullControl, InheritanceFlags.ContainerInherit, PropagationFlags.None, AccessControlType.Allow)
 				' ResetAccessRule removes every existing rule for this user and adds this one
 				' in their place.
 				regSecurity.ResetAccessRule(revoke)
@@ -52,7 +52,9 @@ Public Class LocalOperations
 						' Deleting and recreating UserChoice drops the values and rules set
 						' above. The new key holds only ProgId = "Applications\" & className.
 						RegFileKey.DeleteSubKey("UserChoice", False)
-						RegFileKey.CreateSubKey("UserChoice").SetValue("ProgId", "Applications\" & className)
+						Using NewUserChoiceKey As RegistryKey = RegFileKey.CreateSubKey("UserChoice")
+							NewUserChoiceKey.SetValue("ProgId", "Applications\" & className)
+						End Using
 					End If
 				End Using
 			End If
