@@ -171,6 +171,7 @@ Public Class frmProgram
         If form.ShowDialog(Owner) = Windows.Forms.DialogResult.OK Then
             oMenuItem.Copy(form.Datasource)
         End If
+        form.Dispose()
     End Sub
 
     Private m_MenuItem As MenuItem
@@ -393,7 +394,7 @@ Public Class frmProgram
         If String.IsNullOrEmpty(txtProgramIcon.Text) Then
             opfDialog.InitialDirectory = "prisania\Cache\prisania_launcher\"
         Else
-            opfDialog.InitialDirectory = txtProgramIcon.Text
+            opfDialog.InitialDirectory = Path.GetDirectoryName(Globals.RelativeToAbsolute(txtProgramIcon.Text))
         End If
         Select Case opfDialog.ShowDialog
             Case System.Windows.Forms.DialogResult.OK
@@ -486,7 +487,7 @@ Public Class frmProgram
             If String.IsNullOrEmpty(txtProgramLink.Text) OrElse Not CheckValidLink() Then
                 flbDialog.SelectedPath = Globals.CurrentDir
             Else
-                flbDialog.SelectedPath = Path.GetPathRoot(txtProgramLink.Text)
+                flbDialog.SelectedPath = Me.mLinkAbsolute
             End If
             Dim res As System.Windows.Forms.DialogResult = flbDialog.ShowDialog
             If res = System.Windows.Forms.DialogResult.OK Then
