@@ -172,7 +172,7 @@ Public Class frmGroupProgram
         If String.IsNullOrEmpty(m_MenuItem.IconSourcePath) Then
             opfDialog.InitialDirectory = "prisania\Cache\prisania_launcher\"
         Else
-            opfDialog.InitialDirectory = m_MenuItem.IconSourcePathAbsolute
+            opfDialog.InitialDirectory = IO.Path.GetDirectoryName(m_MenuItem.IconSourcePathAbsolute)
         End If
 
         Select Case opfDialog.ShowDialog
@@ -424,6 +424,7 @@ Public Class frmGroupProgram
             End If
             '
             Me.lsvLinks.SelectedItems(0).Text = Me.txtProgramLink.Text
+            Me.lsvLinks.SelectedItems(0).ImageKey = MenuLeaf.GetLinkType(Me.txtProgramLink.Text).ToString
 
         Catch ex As ApplicationException
             Message.MsgBoxExclamation(Me, ex.Message, Me.Text)
