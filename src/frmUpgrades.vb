@@ -131,7 +131,7 @@ Public Class frmUpgrades
 
     ''' <summary>
     ''' Stores the newest pubDate shown. Next time, the badge in column 8 covers only items from
-    ''' that day on.
+    ''' that day on. The closed form is disposed, so it leaves the listed items.
     ''' </summary>
     Private Sub frmUpgrades_FormClosing(ByVal sender As Object, _
         ByVal e As System.Windows.Forms.FormClosingEventArgs) _
@@ -146,6 +146,7 @@ Public Class frmUpgrades
             If upgrade.pubDate > lastGoodWebUpdate Then
                 lastGoodWebUpdate = upgrade.pubDate
             End If
+            RemoveHandler upgrade.MenuItem.PropertyChanged, AddressOf m_MenuComponent_PropertyChanged
         Next
         Data.Config.COptions.LastGoodWebUpdate = lastGoodWebUpdate
     End Sub
@@ -478,9 +479,9 @@ Public Class frmUpgrades
     Private Sub UpdateStatistic()
         Dim totaliNuoviProgrammi As Integer = 0
         For Each upgrade As Data.Mnu.MenuItemMached In Me.m_ListUpgradedPgm
-            ' Counts by full timestamp with a strict >, while column 8 compares dates only with
-            ' >=. Items published on the picker's own day show the badge but are not counted.
-            If upgrade.pubDate > Me.dtpLastPubDate.Value Then
+            ' The same test as column 8: dates only, with >=, so every item with the badge is
+            ' counted.
+            If upgrade.pubDate.Date >= Me.dtpLastPubDate.Value.Date Then
                 totaliNuoviProgrammi += 1
             End If
         Next
@@ -539,6 +540,15 @@ Public Class frmUpgrades
 
 #Region " gestione eventi Options "
     Private WithEvents m_Changes As Controller.ChangesMediator
+
+    ''' <summary>
+    ''' The mediator outlives the form: a disposed form, shown or not, leaves it.
+    ''' </summary>
+    Private Sub frmUpgrades_Disposed(ByVal sender As Object, _
+        ByVal e As System.EventArgs) _
+        Handles Me.Disposed
+        m_Changes = Nothing
+    End Sub
 
     Private Sub m_Changes_OptionChangesNotify(ByVal sender As Object, ByVal HotKeyChanged As Boolean) Handles m_Changes.OptionChangesNotify
         Me.DockEnabled = Data.Config.COptions.DockEnabled
