@@ -45,10 +45,10 @@ Public Class frmWizardImportApp
     End Sub
 
     Private Sub chkOnlySelectedFile_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkOnlySelectedFile.CheckedChanged
-        ' Runs on both check and uncheck, so unchecking keeps the file-based name instead of
-        ' restoring the folder name.
+        ' Runs on both check and uncheck: checked gives the file-based name, unchecked gives back
+        ' the folder name that FileName set.
         If Not m_FolderNameUserChanged Then
-            txtFolderName.Text = Path.GetFileNameWithoutExtension(Me.FileName)
+            txtFolderName.Text = If(chkOnlySelectedFile.Checked, Path.GetFileNameWithoutExtension(Me.FileName), Path.GetFileName(Path.GetDirectoryName(Me.FileName)))
         End If
     End Sub
 
