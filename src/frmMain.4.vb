@@ -137,6 +137,7 @@ Partial Public Class frmMain
                 ' 300-pixel control the images are dropped.
                 UsedWidth += Width + CInt(g.MeasureString(item.Text, item.Font).Width) + Margin
             Next
+            g.Dispose()
 
             If UsedWidth > Me.TabControl1.Size.Width Then
                 Me.TabControl1.ImageList = Nothing
@@ -371,6 +372,7 @@ Partial Public Class frmMain
 
                 End If
             End If
+            oFrm.Dispose()
 
         Else
             Globals.Message.MsgBoxExclamation(Me, MyResources.MSG_INVALID_FOLDER, Me.tsmInstallSoftware.Text)
