@@ -192,7 +192,7 @@ Public Class frmFilesList
                                 If .SelectedPath.ToLower.Contains( _
                                    "prisania\Bin\".ToLower) Then
                                     ' The app name is the last segment of the chosen folder.
-                                    m_CurrentAppName = IO.Path.GetFileNameWithoutExtension(.SelectedPath)
+                                    m_CurrentAppName = IO.Path.GetFileName(.SelectedPath)
                                     Exit Do
                                 Else
                                     Message.MsgBoxExclamation(Me, String.Format(MyResources.MSG_SELECT_BIN_FOLDER, _
