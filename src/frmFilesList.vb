@@ -278,7 +278,7 @@ Public Class frmFilesList
                 AddFolder(sFolder, _
                           sConfig.Contains(String.Concat("$lib$" & _
                                            IO.Path.DirectorySeparatorChar, _
-                                           IO.Path.GetFileNameWithoutExtension(sFolder).ToLower)))
+                                           IO.Path.GetFileName(sFolder).ToLower)))
             Next
         End If
         ' Nodes(0) is the root made by Clear. With nothing found the form is not shown, and the

@@ -268,6 +268,8 @@ Partial Public Class frmMain
             Me.m_sPackageToInstall = ""
 
         Catch ex As Exception
+            ' Failed before Stop or Abort (which clear it), so the next install is not refused.
+            Me.m_bInstallPackageInProgress = False
             Message.MsgBoxError(ex)
         End Try
     End Sub
@@ -398,8 +400,8 @@ Partial Public Class frmMain
 
 
     Private Sub InstallPackage(ByVal sFileName As String)
-        ' Only one package install may run at a time. The flag is cleared only by the Stop or
-        ' Abort notification.
+        ' Only one package install may run at a time. The flag is cleared by the Stop or Abort
+        ' notification, or by the worker when it fails before them.
         If Not Me.m_bInstallPackageInProgress Then
             Me.m_bInstallPackageInProgress = True
 
