@@ -28,10 +28,8 @@ Namespace Controller
             oSkippedDrivesToNotify.Clear()
 
             If oSubstDrives.Count > 0 Then
-                Dim FSO As String = MAKE_DRIVE_BAT_FILE
-
                 'create bat file
-                Using OutputFile As StreamWriter = New StreamWriter(FSO)
+                Using OutputFile As StreamWriter = New StreamWriter(MAKE_DRIVE_BAT_FILE)
                     For Each substdrv As String In oSubstDrives
                         Dim rowPath As String = RelativeToAbsolute(Config.COptions.SubstPath(substdrv))
                         If rowPath.EndsWith(System.IO.Path.DirectorySeparatorChar) Then rowPath = rowPath.Substring(0, rowPath.Length - 1)
@@ -54,10 +52,10 @@ Namespace Controller
 
                 If oSubstDrives.Count - oSkippedDrives.Count > 0 Then
                     'in any case if bat exists, try to proceed, maybe exists from previous incomplete subst attempt
-                    ExecuteProcess(FSO, "", "", FormWindowState.Minimized, False, ProcessWindowStyle.Hidden)
+                    ExecuteProcess(MAKE_DRIVE_BAT_FILE, "", "", FormWindowState.Minimized, False, ProcessWindowStyle.Hidden)
                     'in On XP seems not that the subst bat file is executed anytime
                     If Environment.OSVersion.Version.Major > 5 AndAlso Config.COptions.SubstAlsoAsAdmin Then
-                        ElevatedOperations.Istance.ExecuteProcess(FSO, "", "", FormWindowState.Minimized)
+                        ElevatedOperations.Istance.ExecuteProcess(MAKE_DRIVE_BAT_FILE, "", "", FormWindowState.Minimized)
                     End If
                 End If
 

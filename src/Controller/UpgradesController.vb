@@ -110,8 +110,8 @@ Public Class UpgradesController
         Try
 
             ' Build a full menu list
-            Dim X As New ListProgramsMaker(m_MenuTree)
-            Dim l As List(Of peldeVio.Data.Mnu.MenuItem) = X.MakeList()
+            Dim oListMaker As New ListProgramsMaker(m_MenuTree)
+            Dim l As List(Of peldeVio.Data.Mnu.MenuItem) = oListMaker.MakeList()
 
             ' Check if there are some upgrades
             m_UpgradedList = GetUpgradedPrograms(l)
@@ -213,10 +213,10 @@ Public Class UpgradesController
                                 If (Not xmlRtd.IsEmptyElement) Then
                                     Select Case xmlRtd.Name
                                         Case "item"
-                                            Dim OfLimiusXML As peldeVio.Data.Mnu.MenuItemMached = processItemElem(xmlRtd)
+                                            Dim oUpdateItem As peldeVio.Data.Mnu.MenuItemMached = processItemElem(xmlRtd)
 
                                             ' Verifica che ci siano elementi da esaminare
-                                            If Not String.IsNullOrEmpty(OfLimiusXML.Name) Then
+                                            If Not String.IsNullOrEmpty(oUpdateItem.Name) Then
 
                                                 ' Verifica eventuale upgrade launcher
                                                 Try
@@ -224,8 +224,8 @@ Public Class UpgradesController
                                                     ' WEB_PAGE_DOWNLOAD_APPLICATION describes the
                                                     ' launcher itself. It is still matched against the
                                                     ' menu below like any other item.
-                                                    If OfLimiusXML.WppURL.ToLower.Contains("view.1303") Then
-                                                        Dim currentVersion As String = OfLimiusXML.Version.Trim
+                                                    If oUpdateItem.WppURL.ToLower.Contains("view.1303") Then
+                                                        Dim currentVersion As String = oUpdateItem.Version.Trim
 
                                                         ' The launcher check runs only when the version text
                                                         ' has a space after the number. For example,
@@ -259,20 +259,20 @@ Public Class UpgradesController
 
                                                 '#Query Hash
                                                 Try
-                                                    If UrlHash.ContainsKey(OfLimiusXML.WppURLID) Then
+                                                    If UrlHash.ContainsKey(oUpdateItem.WppURLID) Then
 
                                                         ' Ottiene il riferimento dall Hash di comodo
-                                                        Dim t As peldeVio.Data.Mnu.MenuItem = UrlHash(OfLimiusXML.WppURLID)
+                                                        Dim t As peldeVio.Data.Mnu.MenuItem = UrlHash(oUpdateItem.WppURLID)
 
                                                         ' Verifica se il programma è aggiornabile
-                                                        If (t.SoftwareVersion <> OfLimiusXML.Version) OrElse
-                                                                (t.XRevision <> OfLimiusXML.Revision) Then
+                                                        If (t.SoftwareVersion <> oUpdateItem.Version) OrElse
+                                                                (t.XRevision <> oUpdateItem.Revision) Then
 
                                                             ' Predispone la struttura legando la voce MenuItem
-                                                            OfLimiusXML.MenuItem = t
+                                                            oUpdateItem.MenuItem = t
 
                                                             ' Inserisce la struttura nella lista di ritorno
-                                                            l.Add(OfLimiusXML)
+                                                            l.Add(oUpdateItem)
                                                         End If
                                                         ' An ID match ends the search even when the versions
                                                         ' are equal. An up-to-date item therefore never
@@ -293,20 +293,20 @@ Public Class UpgradesController
 
                                                     ''#Query Hash
                                                     Try
-                                                        If NameHash.ContainsKey(OfLimiusXML.Name.ToLower) Then
+                                                        If NameHash.ContainsKey(oUpdateItem.Name.ToLower) Then
 
                                                             ' Ottiene il riferimento dall Hash di comodo
-                                                            Dim t As peldeVio.Data.Mnu.MenuItem = NameHash(OfLimiusXML.Name.ToLower)
+                                                            Dim t As peldeVio.Data.Mnu.MenuItem = NameHash(oUpdateItem.Name.ToLower)
 
                                                             ' Verifica se il programma è aggiornabile
-                                                            If (t.SoftwareVersion <> OfLimiusXML.Version) OrElse
-                                                                    (t.XRevision <> OfLimiusXML.Revision) Then
+                                                            If (t.SoftwareVersion <> oUpdateItem.Version) OrElse
+                                                                    (t.XRevision <> oUpdateItem.Revision) Then
 
                                                                 ' Predispone la struttura legando la voce MenuItem
-                                                                OfLimiusXML.MenuItem = t
+                                                                oUpdateItem.MenuItem = t
 
                                                                 ' Inserisce la struttura nella lista di ritorno
-                                                                l.Add(OfLimiusXML)
+                                                                l.Add(oUpdateItem)
                                                             End If
                                                         End If
                                                     Catch ex As Exception
@@ -436,14 +436,14 @@ Public Class UpgradesController
             theEntry = s.GetNextEntry()
             If theEntry IsNot Nothing Then
 
-                Using streamWriter As FileStream = File.Create(sXMLFileName)
+                Using oOutput As FileStream = File.Create(sXMLFileName)
                     Dim size As Integer = 2048
                     Dim data(2047) As Byte
                     While True
                         ' Read returns 0 at the end of the entry, which ends the copy.
                         size = s.Read(data, 0, data.Length)
                         If size > 0 Then
-                            streamWriter.Write(data, 0, size)
+                            oOutput.Write(data, 0, size)
                         Else
                             Exit While
                         End If
