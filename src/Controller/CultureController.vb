@@ -50,8 +50,7 @@ Namespace Controller
 		Private Shared Sub ChangeLanguageOfXFile()
 
 			'Modifica di file associati a tale lingua nel caso in cui funzionalita' x drive attiva
-			Dim bolGnuWinActive = COptions.ShitMode
-			If (bolGnuWinActive) Then
+			If (COptions.ShitMode) Then
 
 				Globals.CreateDirIfNotExist("prisania\XDrive\it\")
 				Globals.CreateDirIfNotExist("prisania\XDrive\en\")

@@ -62,8 +62,7 @@ Namespace Controller
                         Try
 
                             While xml.Read()
-                                Dim nodeType As XmlNodeType = xml.NodeType
-                                If nodeType = XmlNodeType.Element Then
+                                If xml.NodeType = XmlNodeType.Element Then
                                     If Not xml.IsEmptyElement Then
                                         Select Case xml.Name
                                             Case "files"
@@ -83,9 +82,7 @@ Namespace Controller
 
                 Else
                     ' With no file, a single empty group is added under the root.
-                    Dim mnu As MenuNode = New MenuNode("Default Category")
-
-                    CType(m_MnuRoot, MenuNode).Add(mnu)
+                    CType(m_MnuRoot, MenuNode).Add(New MenuNode("Default Category"))
                 End If
 
                 'Create icon icon from original software
@@ -326,7 +323,7 @@ Namespace Controller
 
         Private Shared Sub processSingleFileElem(ByVal mnu As MenuComponent, ByVal Xml As XmlReader)
             Dim newItem As MenuItem
-            Dim noteField As String = ""
+            Dim nodeField As String = ""
 
             newItem = New MenuItem(Xml.GetAttribute("name").Trim)
             CType(mnu, MenuNode).Add(newItem)
@@ -341,12 +338,12 @@ Namespace Controller
                         Dim valueText As String = Xml.Value.Trim
 
                         'Caso field Empty
-                        If noteField.Length = 0 _
+                        If nodeField.Length = 0 _
                         OrElse valueText.Length = 0 Then
                             Continue While
                         End If
 
-                        Select Case noteField
+                        Select Case nodeField
                             Case "PathCache"
                                 newItem.IconCachePath = valueText
                             Case "icon"
@@ -391,9 +388,9 @@ Namespace Controller
                                 newItem.AssociationsPriority = (valueText = XML_TRUE)
                         End Select
                     Case XmlNodeType.Element
-                        noteField = Xml.Name
+                        nodeField = Xml.Name
                     Case XmlNodeType.EndElement
-                        noteField = ""
+                        nodeField = ""
                 End Select
             End While
 
@@ -508,16 +505,14 @@ Namespace Controller
         ''' tag.
         ''' </summary>
         Private Shared Sub processSeparator(ByVal mnu As MenuComponent, ByVal Xml As XmlReader)
-            Dim newItem As MenuLeaf = New MenuSeparator
-
-            CType(mnu, MenuNode).Add(newItem)
+            CType(mnu, MenuNode).Add(New MenuSeparator)
         End Sub
 
         Private Sub processOptionNode(ByVal Xml As XmlReader)
             ' Import only. Save never writes an Option or MRU section back, so after loading these
             ' settings live only in the ini.
             Dim WppIni As IniFile = New IniFile("prisania\User\prisania_launcher\prisaNia.ini")
-            Dim noteField As String = ""
+            Dim nodeField As String = ""
 
             While Xml.Read
                 If Xml.NodeType = XmlNodeType.EndElement _
@@ -530,25 +525,25 @@ Namespace Controller
                         Dim valueText As String = Xml.Value.Trim
 
                         'Caso field Empty
-                        If noteField.Length = 0 _
+                        If nodeField.Length = 0 _
                         OrElse valueText.Length = 0 Then
                             Continue While
                         End If
 
-                        Select Case noteField
+                        Select Case nodeField
                             ' Only these names are carried into the ini; any other Option child is
                             ' dropped.
                             Case "StartOnWindowsStartup", "StartUpShowPanel", "HoldSize", "MainOnTop", "AutorunInf", "HideSearch", "HideStats", "ActiveMRU", "ActiveSubMenuMRU", "ActiveBackup", "ActiveHotKey", "ActiveAutorun", "ActiveTrayIcon"
                                 'BoolValue
-                                WppIni.KeyBool("Option", noteField) = InStr(",yes,1,", "," & valueText & ",", CompareMethod.Text) > 0
+                                WppIni.KeyBool("Option", nodeField) = InStr(",yes,1,", "," & valueText & ",", CompareMethod.Text) > 0
                             Case "ListFormWidth", "ListFormHeight", "TreeViewFontName", "TreeViewFontSize", "TreeViewFontColor", "MRUNumber", "BackupNumber", "ActionClickLeft"
                                 'String Value
-                                WppIni.Key("Option", noteField) = valueText
+                                WppIni.Key("Option", nodeField) = valueText
                         End Select
                     Case XmlNodeType.Element
-                        noteField = Xml.Name
+                        nodeField = Xml.Name
                     Case XmlNodeType.EndElement
-                        noteField = ""
+                        nodeField = ""
                 End Select
             End While
 
@@ -556,7 +551,7 @@ Namespace Controller
 
         Private Sub processMruNode(ByVal Xml As XmlReader)
             Dim WppIni As IniFile = New IniFile("prisania\User\prisania_launcher\prisaNia.ini")
-            Dim noteField As String = ""
+            Dim nodeField As String = ""
 
             While Xml.Read
                 If Xml.NodeType = XmlNodeType.EndElement _
@@ -569,17 +564,17 @@ Namespace Controller
                         Dim valueText As String = Xml.Value.Trim
 
                         'Caso field Empty
-                        If noteField.Length = 0 _
+                        If nodeField.Length = 0 _
                         OrElse valueText.Length = 0 Then
                             Continue While
                         End If
 
                         'MRU File
-                        WppIni.Key("MRU", noteField) = valueText
+                        WppIni.Key("MRU", nodeField) = valueText
                     Case XmlNodeType.Element
-                        noteField = Xml.Name
+                        nodeField = Xml.Name
                     Case XmlNodeType.EndElement
-                        noteField = ""
+                        nodeField = ""
                 End Select
             End While
 
@@ -644,10 +639,10 @@ Namespace Controller
                         tw.WriteLine(String.Format(strBase, space, "parameters", EscapeXML(itemNode.Parameters)))
                     End If
                     If itemNode.SendTo Then
-                        tw.WriteLine(String.Format(strBase, space, "SendTo", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "SendTo", XML_TRUE))
                     End If
                     If itemNode.ShortcutDesktop Then
-                        tw.WriteLine(String.Format(strBase, space, "ShortcutDesktop", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "ShortcutDesktop", XML_TRUE))
                     End If
                     ' Default values are left out: Never, Normal, PreDefined and False. Load
                     ' leaves a property untouched when its element is missing, so the round trip
@@ -658,7 +653,7 @@ Namespace Controller
                     ' Modifier and code are written only while HotKey is on, so they are not saved
                     ' when it is off.
                     If itemNode.HotKey Then
-                        tw.WriteLine(String.Format(strBase, space, "HotKey", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "HotKey", XML_TRUE))
                         tw.WriteLine(String.Format(strBase, space, "HotKeyModifier", CInt(itemNode.HotKeyModifier)))
                         tw.WriteLine(String.Format(strBase, space, "HotKeyCode", CInt(itemNode.HotKeyCode)))
                     End If
@@ -669,22 +664,22 @@ Namespace Controller
                         tw.WriteLine(String.Format(strBase, space, "WorkingDir", EscapeXML(itemNode.WorkingDir)))
                     End If
                     If itemNode.AsAdmin Then
-                        tw.WriteLine(String.Format(strBase, space, "AsAdmin", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "AsAdmin", XML_TRUE))
                     End If
                     If itemNode.ActionOnExe <> MenuActionOnExe.PreDefined Then
                         tw.WriteLine(String.Format(strBase, space, "ActionOnExe", CInt(itemNode.ActionOnExe)))
                     End If
                     If itemNode.IsNotOnMRU Then
-                        tw.WriteLine(String.Format(strBase, space, "DontInsertMRU", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "DontInsertMRU", XML_TRUE))
                     End If
                     If itemNode.HideSoftwareMenu Then
-                        tw.WriteLine(String.Format(strBase, space, "HideSoftwareMenu", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "HideSoftwareMenu", XML_TRUE))
                     End If
                     If itemNode.IgnoreUpgradesAlert Then
-                        tw.WriteLine(String.Format(strBase, space, "IgnoreUpgradesAlert", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "IgnoreUpgradesAlert", XML_TRUE))
                     End If
                     If itemNode.AssociationsPriority Then
-                        tw.WriteLine(String.Format(strBase, space, "AssociationsPriority", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "AssociationsPriority", XML_TRUE))
                     End If
 
                     tw.WriteLine(String.Format("{0}</file>", space))
@@ -725,13 +720,13 @@ Namespace Controller
                         tw.WriteLine(String.Format(strBase, space, "ActionOnExe", CInt(itemGroup.ActionOnExe)))
                     End If
                     If itemGroup.AsAdmin Then
-                        tw.WriteLine(String.Format(strBase, space, "AsAdmin", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "AsAdmin", XML_TRUE))
                     End If
                     If itemGroup.IsNotOnMRU Then
-                        tw.WriteLine(String.Format(strBase, space, "DontInsertMRU", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "DontInsertMRU", XML_TRUE))
                     End If
                     If itemGroup.HideSoftwareMenu Then
-                        tw.WriteLine(String.Format(strBase, space, "HideSoftwareMenu", "1"))
+                        tw.WriteLine(String.Format(strBase, space, "HideSoftwareMenu", XML_TRUE))
                     End If
 
                     tw.WriteLine(String.Format("{0}</GroupSoftware>", space))
@@ -780,10 +775,10 @@ Namespace Controller
 
             If source.Count > 0 Then
                 'Controllo se c'è un cambio di giorno
-                Dim lenSCompare As Integer = CStr("prisania\Backups\prisania_launcher\" & "\prisaNiaLauncher_").Length
+                Dim lenSCompare As Integer = ("prisania\Backups\prisania_launcher\" & "\prisaNiaLauncher_").Length
 
                 Dim lastFile As String = CType(source(0), String)
-                ' Cutting 49 characters and then everything from index 10 leaves the "yyyy-MM-dd"
+                ' Cutting 52 characters and then everything from index 10 leaves the "yyyy-MM-dd"
                 ' part of the timestamp, the day used for grouping.
                 Dim lastData As String = lastFile.Remove(0, lenSCompare - 1).Remove(10)
 
