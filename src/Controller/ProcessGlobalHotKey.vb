@@ -84,9 +84,9 @@ Namespace Controller
 
                 Select Case item.HotKeyCode
                     Case MenuHotKeyCode.KEY_A To MenuHotKeyCode.KEY_Z
-                        value = &H41% + CInt(item.HotKeyCode)
+                        value = Keys.A + CInt(item.HotKeyCode)
                     Case MenuHotKeyCode.F1 To MenuHotKeyCode.F12
-                        value = &H70% + (CInt(item.HotKeyCode) - CInt(MenuHotKeyCode.F1))
+                        value = Keys.F1 + (CInt(item.HotKeyCode) - CInt(MenuHotKeyCode.F1))
                 End Select
 
                 Return CType(value, System.Windows.Forms.Keys)

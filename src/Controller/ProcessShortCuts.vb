@@ -4,7 +4,6 @@ Imports peldeVio.Data.Mnu
 Imports peldeVio.Utility
 Imports System.Threading
 Imports System.Threading.Thread
-Imports ShellLib
 
 Namespace Controller
     Public Class ProcessShortCuts
