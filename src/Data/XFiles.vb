@@ -48,8 +48,7 @@ Namespace Data
 
                 ' By this point a missing INI has already raised XfilesException. Only errors
                 ' while reading fall through to an empty string.
-                Dim link_abs = oMenuItem.LinkAbsolute
-                If Not String.IsNullOrEmpty(link_abs) Then
+                If Not String.IsNullOrEmpty(oMenuItem.LinkAbsolute) Then
                     Try
                         oIniFile.FileName = oMenuItem.ConfigFileName
                         If IsNothing(defaultValue) Then
@@ -80,8 +79,7 @@ Namespace Data
                 ' Exception if doesn't exist
                 checkIniExist(oMenuItem)
 
-                Dim link_abs = oMenuItem.LinkAbsolute
-                If Not String.IsNullOrEmpty(link_abs) Then
+                If Not String.IsNullOrEmpty(oMenuItem.LinkAbsolute) Then
                     Try
                         oIniFile.FileName = oMenuItem.ConfigFileName
                         oIniFile(section, key) = Value

@@ -325,7 +325,7 @@ Public Class COptions
         Get
             ' The stored integer is cast without checking, so a value outside 0 to 2 comes back as
             ' an enum value with no name.
-            Return CType(oIniFile.KeyInt(SECTION_OPTION, "ActionClickLeft", 0), enuActionClickLeft)
+            Return CType(oIniFile.KeyInt(SECTION_OPTION, "ActionClickLeft", enuActionClickLeft.NoAction), enuActionClickLeft)
         End Get
         Set(ByVal value As enuActionClickLeft)
             oIniFile.KeyInt(SECTION_OPTION, "ActionClickLeft") = CInt(value)
@@ -678,8 +678,7 @@ Public Class COptions
             Try
                 Dim iw As Integer = oIniFile.KeyInt("Option", "ListFormWidth", 242)
                 Dim ih As Integer = oIniFile.KeyInt("Option", "ListFormHeight", 521)
-                Dim sz As New Size(iw, ih)
-                Return sz
+                Return New Size(iw, ih)
             Catch ex As Exception
                 Return New Size(242, 521)
             End Try
@@ -947,9 +946,8 @@ Public Class CSettingsList
     ''' </summary>
     Property ValueAsInteger(ByVal name As String) As Integer
         Get
-            Dim raw As String = MyBase.Item(name)
             ' Integer.Parse uses the current culture's number format.
-            Return Integer.Parse(raw)
+            Return Integer.Parse(MyBase.Item(name))
         End Get
         Set(ByVal value As Integer)
             Try

@@ -690,8 +690,7 @@ Namespace Data.Mnu
         ''' </summary>
         Private Function GetExternalParameterFromINI(FileName As String, section As String, key As String, Optional defaultValue As String = Nothing) As String
 
-            Dim link_abs = LinkAbsolute
-            If Not String.IsNullOrEmpty(link_abs) Then
+            If Not String.IsNullOrEmpty(LinkAbsolute) Then
                 Try
                     oIniFile.FileName = FileName
                     If IsNothing(defaultValue) Then

@@ -57,12 +57,12 @@ Namespace Data.Mnu
 
     Public ReadOnly Property WppURLID() As String
       Get
-        Dim sRet As String = Me.WppURL
+        Dim sWppURL As String = Me.WppURL
         Dim sKey As String = ""
         ' With no "view." in the URL, IndexOf gives -1 and Substring throws, as it does for a
         ' Nothing URL; both cases return "".
         Try
-          sKey = sRet.Substring(sRet.ToLower.IndexOf("view."))
+          sKey = sWppURL.Substring(sWppURL.ToLower.IndexOf("view."))
         Catch ex As Exception
 
         End Try

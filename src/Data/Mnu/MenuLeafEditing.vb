@@ -129,10 +129,7 @@ Namespace Data.Mnu
 #End Region ' Constructors
 
         Public Overrides Function Clone() As MenuComponent
-            Dim oItemClone As MenuSeparator
-            oItemClone = New MenuSeparator
-
-            Return oItemClone
+            Return New MenuSeparator
         End Function
 
         Public Overrides Sub Copy(ByVal oOther As MenuComponent)

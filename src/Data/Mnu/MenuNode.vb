@@ -107,8 +107,8 @@ Namespace Data.Mnu
     ''' </summary>
     Public Overrides Sub Explore(ByVal depth As Integer, ByVal explorer As IMenuExplorer)
       explorer.EntryOnNode(depth, Me)
-      For Each oLeaf As MenuComponent In m_List
-        oLeaf.Explore(depth + 1, explorer)
+      For Each oChild As MenuComponent In m_List
+        oChild.Explore(depth + 1, explorer)
       Next
       explorer.ExitOnNode(depth, Me)
     End Sub
