@@ -15,7 +15,7 @@ Partial Public Class IconExtractor
     Public Shared Function SHGetFileInfo(ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
         If Not IO.File.Exists(pszPath) Then Return IntPtr.Zero
 
-        Dim nSize As Integer = If((uFlags And SGHFI.SHGFI_SMALLICON) <> 0, 16, 32)
+        Dim nSize As Integer = If((uFlags And SHGFI.SHGFI_SMALLICON) <> 0, 16, 32)
         Using oIcon As Icon = Icon.ExtractAssociatedIcon(pszPath)
             Using oBitmap As New Bitmap(oIcon.ToBitmap(), nSize, nSize)
                 psfi.iconHandle = oBitmap.GetHicon()

@@ -167,7 +167,7 @@ Partial Public Class IconExtractor
         Public hbmColor As IntPtr
     End Structure
 
-    Public Enum SGHFI As Integer
+    Public Enum SHGFI As Integer
         SHGFI_ICON = &H100
         SHGFI_SMALLICON = &H1
         SHGFI_LARGEICON = &H0
@@ -184,28 +184,28 @@ Partial Public Class IconExtractor
         shfi.displayName = New String(Chr(0), 260)
         shfi.typeName = New String(Chr(0), 80)
 
-        Dim iconSize As Integer = IIf(largeIcon, SGHFI.SHGFI_LARGEICON, SGHFI.SHGFI_SMALLICON)
+        Dim iconSize As Integer = IIf(largeIcon, SHGFI.SHGFI_LARGEICON, SHGFI.SHGFI_SMALLICON)
         ' The handle comes back in shfi.iconHandle, not in hI. The caller owns it and must release
         ' it with DestroyIcon.
-        Dim hI As IntPtr = SHGetFileInfo(applicationName, 0, shfi, Marshal.SizeOf(shfi), SGHFI.SHGFI_ICON Or iconSize)
+        Dim hI As IntPtr = SHGetFileInfo(applicationName, 0, shfi, Marshal.SizeOf(shfi), SHGFI.SHGFI_ICON Or iconSize)
         If hI = IntPtr.Zero Then
             'maybe for directory or some weird Windows file, like IExplore.exe or Media Player Classic
             'ListView uses those 2 flags when it is in 'LargeIcon' mode.
             'Empirically I noticed those files only have Large Icon, the small one shows the shortcut arrow.
-            iconSize = IIf(Not largeIcon, SGHFI.SHGFI_LARGEICON, SGHFI.SHGFI_SMALLICON)
-            hI = SHGetFileInfo(applicationName, 0, shfi, Marshal.SizeOf(shfi), SGHFI.SHGFI_ICON Or iconSize)
+            iconSize = IIf(Not largeIcon, SHGFI.SHGFI_LARGEICON, SHGFI.SHGFI_SMALLICON)
+            hI = SHGetFileInfo(applicationName, 0, shfi, Marshal.SizeOf(shfi), SHGFI.SHGFI_ICON Or iconSize)
         End If
         ' Callers treat IntPtr.Zero as no icon found.
         Return shfi.iconHandle
     End Function
 
     Public Shared Function ExtractIcon(ByVal fileName As String, ByVal icoFileName As String) As Icon
-        Dim hwnd As IntPtr = AssociatedIcon(fileName)
-        If hwnd <> IntPtr.Zero Then
+        Dim hIcon As IntPtr = AssociatedIcon(fileName)
+        If hIcon <> IntPtr.Zero Then
             Dim info As New ICONINFO()
             ' GetIconInfo hands out new colour and mask bitmaps that the caller must free with
             ' DeleteObject.
-            GetIconInfo(hwnd, info)
+            GetIconInfo(hIcon, info)
 
             ' FromHbitmap makes a managed copy, so the GDI handles can be freed below. Both copies
             ' must exist before those calls.
@@ -219,7 +219,7 @@ Partial Public Class IconExtractor
             End If
             Dim bmMask As Bitmap = Image.FromHbitmap(info.hbmMask)
 
-            DestroyIcon(hwnd)
+            DestroyIcon(hIcon)
             DeleteObject(info.hbmColor)
             DeleteObject(info.hbmMask)
 
@@ -285,10 +285,10 @@ Partial Public Class IconExtractor
     ''' Copies the locked bits with their row padding into a bottom-up buffer, as the bitmap data in
     ''' an icon expects. Row 0 goes to row h-1. For h = 16, row 3 lands at row 12.
     ''' </summary>
-    Private Shared Function CreateBitmapBuffer(ByVal bmMask As Bitmap) As Byte()
+    Private Shared Function CreateBitmapBuffer(ByVal bmSource As Bitmap) As Byte()
         ' Locked in the bitmap's own pixel format, so the buffer keeps the same bit depth that
         ' BuildIconFile writes as BitCount.
-        Dim bmpData = bmMask.LockBits(New Rectangle(0, 0, bmMask.Width, bmMask.Height), ImageLockMode.[ReadOnly], bmMask.PixelFormat)
+        Dim bmpData = bmSource.LockBits(New Rectangle(0, 0, bmSource.Width, bmSource.Height), ImageLockMode.[ReadOnly], bmSource.PixelFormat)
         Dim arr = New Byte((Math.Abs(bmpData.Stride) * bmpData.Height) - 1) {}
         Dim h = bmpData.Height
         Dim w = Math.Abs(bmpData.Stride)
@@ -302,7 +302,7 @@ Partial Public Class IconExtractor
                 arr(matrixIndex) = v
             Next
         Next
-        bmMask.UnlockBits(bmpData)
+        bmSource.UnlockBits(bmpData)
         Return arr
     End Function
 

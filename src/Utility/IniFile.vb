@@ -205,9 +205,8 @@ Namespace Utility
 			End Function
 
 			Private Sub SetKey(ByVal Application As String, ByVal Key As String, ByVal Value As String)
-				Dim nRet As Integer
 				SyncLock (oLockObject)
-					nRet = WritePrivateProfileString(Application, Key, Value, smFileName)
+					WritePrivateProfileString(Application, Key, Value, smFileName)
 				End SyncLock
 			End Sub
 

@@ -28,14 +28,11 @@ Namespace Utility
 			End Sub
 
 			Public Shared Function Format(ByVal message As String, ByVal ParamArray args() As Object) As String
-				Dim sMsg As String = String.Format(message, args)
-				Format = ExpandCtrlChars(sMsg)
+				Format = ExpandCtrlChars(String.Format(message, args))
 			End Function
 
 			Public Shared Function ExpandCtrlChars(ByVal sValue As String) As String
-				Dim sRet As String
-				sRet = Replace(sValue, "\§", Environment.NewLine)
-				Return sRet
+				Return Replace(sValue, "\§", Environment.NewLine)
 			End Function
 
 			Private Shared Function BuildErrorMsg(ByVal ex As Exception) As String
@@ -127,9 +124,7 @@ Namespace Utility
 			''' </summary>
 			''' <remarks></remarks>
 			Public Shared Sub WriteError(ByVal ex As Exception)
-				Dim sMsg As String = BuildErrorMsg(ex)
-
-				WriteLineLog(sMsg)
+				WriteLineLog(BuildErrorMsg(ex))
 			End Sub
 
 		#End Region

@@ -6,7 +6,7 @@ Public Class Registry
   ' Standard registry keys
   Const HKEY_CURRENT_USER As Int32 = &H80000001
 
-  Const NERR_Success As UInt32 = 0
+  Const ERROR_SUCCESS As UInt32 = 0
   Const REG_NONE As Int32 = 0 ' No value type
   ' advapi.dll
   Private Declare Function RegOpenKey Lib "advapi32.dll" Alias "RegOpenKeyA" (ByVal hKey As IntPtr, ByVal lpSubKey As String, ByRef phkResult As IntPtr) As Int32
@@ -25,7 +25,7 @@ Public Class Registry
     ' "Software\X" under &H80000002. A path with no known root is opened whole under
     ' HKEY_CURRENT_USER.
     If sFullKey.StartsWith("HKEY_CURRENT_USER") OrElse sFullKey.StartsWith("HKCU") Then
-      hMainKey = &H80000001
+      hMainKey = HKEY_CURRENT_USER
     ElseIf sFullKey.StartsWith("HKEY_LOCAL_MACHINE") OrElse sFullKey.StartsWith("HKLM") Then
       hMainKey = &H80000002
     ElseIf sFullKey.StartsWith("HKEY_CLASSES_ROOT") OrElse sFullKey.StartsWith("HKCR") Then
@@ -49,7 +49,7 @@ Public Class Registry
     Dim Ret As Integer
     ' A root key handle is sign-extended to the pointer size, as Windows defines it.
     Ret = RegOpenKey(New IntPtr(hMainKey), strKey, hKey)
-    If Ret = NERR_Success Then
+    If Ret = ERROR_SUCCESS Then
       ' Null data with a length of zero gives a value with no bytes.
       Call RegSetValueEx(hKey, ValueName, 0, REG_NONE, Nothing, 0)
       Call RegCloseKey(hKey)

@@ -33,9 +33,7 @@ Namespace Utility
 				CreateResources(f)
 			End If
 
-			Dim myKyes = oIniFile.GetKeys(f.Name)
-
-			For Each key As String In myKyes
+			For Each key As String In oIniFile.GetKeys(f.Name)
 				' Only the first two parts of the key are used: "btnOk.Text.x" sets "Text". A key
 				' without a dot only fails inside the Try below, where the failure is logged.
 				Dim infos = key.Split(New Char() {"."c})
@@ -69,24 +67,23 @@ Namespace Utility
 			Dim cts As FieldInfo() = f.GetType.GetFields(BF)
 
 			For Each p As FieldInfo In cts
-				Dim PreName = p.Name
-				Dim sobjName = PreName.Substring(1)
+				Dim sobjName = p.Name.Substring(1)
 
-				Dim ObjWz = GetObjectByName(f, sobjName)
-				If ObjWz Is Nothing Then
+				Dim oObj = GetObjectByName(f, sobjName)
+				If oObj Is Nothing Then
 					Continue For
 				End If
 
 				' Only these types are recorded, and all of them are handled alike. Fields of any
 				' other type are skipped.
-				If TypeOf ObjWz Is Control Then
-					SerializeStringProperties(f, ObjWz, sobjName)
-				ElseIf TypeOf ObjWz Is ToolStripItem Then
-					SerializeStringProperties(f, ObjWz, sobjName)
-				ElseIf TypeOf ObjWz Is ContextMenuStrip Then
-					SerializeStringProperties(f, ObjWz, sobjName)
-				ElseIf TypeOf ObjWz Is ColumnHeader OrElse TypeOf ObjWz Is DataGridViewTextBoxColumn Then
-					SerializeStringProperties(f, ObjWz, sobjName)
+				If TypeOf oObj Is Control Then
+					SerializeStringProperties(f, oObj, sobjName)
+				ElseIf TypeOf oObj Is ToolStripItem Then
+					SerializeStringProperties(f, oObj, sobjName)
+				ElseIf TypeOf oObj Is ContextMenuStrip Then
+					SerializeStringProperties(f, oObj, sobjName)
+				ElseIf TypeOf oObj Is ColumnHeader OrElse TypeOf oObj Is DataGridViewTextBoxColumn Then
+					SerializeStringProperties(f, oObj, sobjName)
 				End If
 			Next
 		End Sub
@@ -132,8 +129,7 @@ Namespace Utility
 		''' SetValue throws, and ManageResource logs the error.
 		''' </summary>
 		Private Shared Sub SetProperty(ByVal myObject As Object, ByVal PropertyName As String, ByVal Value As Object)
-			Dim ty As Type = myObject.GetType()
-			Dim pinfo = ty.GetProperty(PropertyName)
+			Dim pinfo = myObject.GetType().GetProperty(PropertyName)
 
 			If pinfo IsNot Nothing Then
 				pinfo.SetValue(myObject, Value, Nothing)

@@ -22,10 +22,10 @@ Namespace Utility
 						Case FormWindowState.Minimized
 							.WindowStyle = 7
 						Case FormWindowState.Maximized
-							.WindowStyle = 3
+							.WindowStyle = WshWindowStyle.WshMaximizedFocus
 						' Normal and any other state map to 1, a normal window.
 						Case Else
-							.WindowStyle = 1
+							.WindowStyle = WshWindowStyle.WshNormalFocus
 					End Select
 					.Description = sDescription
 					.WorkingDirectory = sWorkingDirectory

@@ -158,7 +158,7 @@ Namespace Utility.Window
                     ' grid's DefaultCellStyle gives: that one is read then.
                     Dim RowStyle As DataGridViewCellStyle = e.InheritedRowStyle
                     If RowStyle.Font Is Nothing Then RowStyle = DefaultCellStyle
-                    Dim BrushFront As New SolidBrush(RowStyle.BackColor)
+                    Dim BrushBack As New SolidBrush(RowStyle.BackColor)
                     Dim RectAround As Rectangle = e.RowBounds
                     Select Case BorderStyle
                         Case System.Windows.Forms.BorderStyle.FixedSingle
@@ -171,7 +171,7 @@ Namespace Utility.Window
 
                     ' Filling with the row back colour covers the cells already painted, so a
                     ' header row shows only its text and line.
-                    e.Graphics.FillRectangle(BrushFront, RectAround)
+                    e.Graphics.FillRectangle(BrushBack, RectAround)
 
                     Dim FolderFont As New System.Drawing.Font(RowStyle.Font, FontStyle.Bold)
                     If String.IsNullOrEmpty(m_GroupHeader) Then
@@ -193,7 +193,7 @@ Namespace Utility.Window
                         e.Graphics.FillRectangle(LinearBrush, rect)
                     End Using
 
-                    BrushFront.Dispose()
+                    BrushBack.Dispose()
                     FolderFont.Dispose()
                     ' The fill also covers the row header, so it is redrawn here without the
                     ' selection background. Mono would paint a hidden one too.

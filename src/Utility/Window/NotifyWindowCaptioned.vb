@@ -20,10 +20,10 @@ Public Class NotifyWindowCaptioned
 
 
 
-    Dim local_RDisplay As Rectangle = Me.rDisplay
+    Dim rGradient As Rectangle = Me.rDisplay
     ' Gradient fills use a rectangle one pixel narrower than rDisplay; the solid fill uses
     ' rDisplay unchanged.
-    local_RDisplay.Width -= 1
+    rGradient.Width -= 1
 
 
     If BackgroundStyle = BackgroundStyles.Solid Then
@@ -50,7 +50,7 @@ Public Class NotifyWindowCaptioned
 
       ' Caption band height in pixels; the body gradient starts below it.
       Dim intTitleHeight As Integer = 34
-      Dim rBanner As Rectangle = local_RDisplay
+      Dim rBanner As Rectangle = rGradient
 
 
       rBanner.Height = intTitleHeight
@@ -64,16 +64,16 @@ Public Class NotifyWindowCaptioned
 
       ' Y becomes 34 whatever rDisplay.Y is. A display shorter than 34 pixels leaves the body a
       ' zero or negative height.
-      local_RDisplay.Y = rBanner.Height
-      local_RDisplay.Height -= rBanner.Height
+      rGradient.Y = rBanner.Height
+      rGradient.Height -= rBanner.Height
 
-      Using b As New LinearGradientBrush(local_RDisplay, GradientColor, BackColor, gradientMode)
+      Using b As New LinearGradientBrush(rGradient, GradientColor, BackColor, gradientMode)
 
         If Blend IsNot Nothing Then
           b.Blend = Blend
         End If
 
-        e.Graphics.FillRectangle(b, local_RDisplay)
+        e.Graphics.FillRectangle(b, rGradient)
       End Using
 
     End If

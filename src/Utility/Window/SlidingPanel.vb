@@ -105,7 +105,7 @@ Namespace Utility.Window
 			Splitter.Invalidate()
 		End Sub
 
-		Private Sub ToolStrip1_ItemAdded(sender As Object, e As ToolStripItemEventArgs) Handles TabList.ItemAdded
+		Private Sub TabList_ItemAdded(sender As Object, e As ToolStripItemEventArgs) Handles TabList.ItemAdded
 			With e.Item
 				.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
 				.ImageAlign = ContentAlignment.TopCenter
