@@ -1,7 +1,4 @@
-Imports PeldeVio.Component.Programs.UpgradeAgent
 Imports peldeVio.Controller
-Imports peldeVio.Controller.Programs.iFDB
-Imports peldeVio.Interface.Programs
 Imports peldeVio.Utility
 
 Partial Public Class frmMain

@@ -4,7 +4,6 @@ Imports System.Collections.Generic
 Imports Microsoft.Win32
 
 Imports peldeVio.Utility
-Imports peldeVio.Utility.WinAPI
 Imports peldeVio.Utility.Window
 Imports peldeVio.Data
 Imports peldeVio.Data.Config

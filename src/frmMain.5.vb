@@ -2,17 +2,9 @@
 
 Imports peldeVio.Controller
 Imports peldeVio.Utility
-Imports peldeVio.Utility.Message.eMessageBoxButtons
-Imports peldeVio.Utility.Message.eMessageBoxIcons
-Imports peldeVio.Utility.Message.eMessageBoxResults
 Imports peldeVio.Utility.Window.eSysIcons
 Imports peldeVio.Utility.Window.TreeViewEx
-Imports peldeVio.Data.Store
-Imports peldeVio.Controller.MimeFile
-Imports peldeVio.Utility.Seven7
-Imports peldeVio.Data.Opt
 Imports peldeVio.Data.Mnu
-Imports peldeVio.Utility.WinShell
 Imports peldeVio.Utility.Window
 
 

@@ -1,18 +1,12 @@
 Imports peldeVio.Utility
-Imports peldeVio.Library
 Imports peldevio.Controller
 Imports peldeVio.Data.Provider
-Imports peldeVio.Data.Entity
-Imports peldeVio.Controller.DataProvider.IniFileProvider
 Imports System.Runtime.InteropServices
-Imports peldeVio.Library.DataProvider.XMLUtility
 Imports System.Xml.XPath
 Imports System.Windows.Forms
 Imports peldeVio.Utility.Window
 Imports System.IO.Compression
-Imports peldeVio.Utility.FileSystem
 Imports System.Drawing.Bitmap
-Imports peldeVio.Controller.Commands
 Imports Microsoft.VisualBasic
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
