@@ -71,10 +71,10 @@ Partial Public Class frmMain
     Private Function SelectedIsMenuItem() As Boolean
         Dim bRet = False
         If Me.TreeViewMenu.SelectedNode IsNot Nothing Then
-            Dim Temp = CType(Me.TreeViewMenu.SelectedNode, TreeNodeComponent)
+            Dim oNode = CType(Me.TreeViewMenu.SelectedNode, TreeNodeComponent)
 
             ' Items and groups are both MenuLeaf; only LeafType tells them apart.
-            If TypeOf Temp.MenuComponent Is Data.Mnu.MenuLeaf AndAlso CType(Temp.MenuComponent, Data.Mnu.MenuLeaf).LeafType = Data.Mnu.MenuLeafType.Item Then
+            If TypeOf oNode.MenuComponent Is Data.Mnu.MenuLeaf AndAlso CType(oNode.MenuComponent, Data.Mnu.MenuLeaf).LeafType = Data.Mnu.MenuLeafType.Item Then
                 bRet = True
             End If
         End If
@@ -85,9 +85,9 @@ Partial Public Class frmMain
     Private Function SelectedIsMenuGroup() As Boolean
         Dim bRet = False
         If Me.TreeViewMenu.SelectedNode IsNot Nothing Then
-            Dim Temp = CType(Me.TreeViewMenu.SelectedNode, TreeNodeComponent)
+            Dim oNode = CType(Me.TreeViewMenu.SelectedNode, TreeNodeComponent)
 
-            If TypeOf Temp.MenuComponent Is Data.Mnu.MenuLeaf AndAlso CType(Temp.MenuComponent, Data.Mnu.MenuLeaf).LeafType = Data.Mnu.MenuLeafType.Group Then
+            If TypeOf oNode.MenuComponent Is Data.Mnu.MenuLeaf AndAlso CType(oNode.MenuComponent, Data.Mnu.MenuLeaf).LeafType = Data.Mnu.MenuLeafType.Group Then
                 bRet = True
             End If
         End If
@@ -129,13 +129,11 @@ Partial Public Class frmMain
         Dim Margin As Integer = 14
 
         With Me.imlTabs.ImageSize
-            Dim Width As Integer = .Width
-
             For Each item As TabPage In Me.TabControl1.TabPages
                 ' Each tab needs its image width, its measured caption width and a 14-pixel
                 ' margin. Example: 16 + 50 + 14 = 80 per tab, so four tabs need 320 pixels; in a
                 ' 300-pixel control the images are dropped.
-                UsedWidth += Width + CInt(g.MeasureString(item.Text, item.Font).Width) + Margin
+                UsedWidth += .Width + CInt(g.MeasureString(item.Text, item.Font).Width) + Margin
             Next
             g.Dispose()
 
@@ -518,7 +516,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub AddInstalledElementToTree(ByVal oEventArgsStop As XInstaller.EventArgsStop)
 
-        With DirectCast(oEventArgsStop, XInstaller.EventArgsStop)
+        With oEventArgsStop
             For Each oItem In .SoftwareList
                 Dim nIndex = -1
                 If Not String.IsNullOrEmpty(oItem.WppURLID) Then

@@ -685,7 +685,7 @@ Partial Public Class frmMain
             If m_CmsRoot.MenuComponent Is oMenuComponent Then Return m_CmsRoot
             For Each oStrip As Object In m_CmsRoot.Nodes
                 If TypeOf oStrip Is IStripBounded Then
-                    Dim oStripBoundFound As IStripBounded = __GetStripBounded(oMenuComponent, CType(oStrip, IStripBounded))
+                    Dim oStripBoundFound As IStripBounded = FindStripBounded(oMenuComponent, CType(oStrip, IStripBounded))
                     If oStripBoundFound IsNot Nothing Then
                         Return oStripBoundFound
                     End If
@@ -703,13 +703,13 @@ Partial Public Class frmMain
         ''' <param name="oTsmItemParent"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Private Function __GetStripBounded(ByVal oMenuComponentToFind As Data.Mnu.MenuComponent, ByVal oTsmItemParent As IStripBounded) As IStripBounded
+        Private Function FindStripBounded(ByVal oMenuComponentToFind As Data.Mnu.MenuComponent, ByVal oTsmItemParent As IStripBounded) As IStripBounded
             If oTsmItemParent.MenuComponent Is oMenuComponentToFind Then Return oTsmItemParent
             If oTsmItemParent.Type <> ElementType.Separator Then
                 ' Every child of a non-separator strip is cast to IStripBounded, so submenus must
                 ' hold only bound items.
                 For Each item As IStripBounded In oTsmItemParent.Nodes
-                    Dim oStripBound As IStripBounded = __GetStripBounded(oMenuComponentToFind, item)
+                    Dim oStripBound As IStripBounded = FindStripBounded(oMenuComponentToFind, item)
                     If oStripBound IsNot Nothing Then
                         Return oStripBound
                     End If
@@ -865,7 +865,7 @@ Partial Public Class frmMain
         Public ReadOnly Property Nodes() As ToolStripItemCollection Implements IStripBounded.Nodes
             Get
                 ' Separators have no children. Callers must check Type before using Nodes, as
-                ' __GetStripBounded does.
+                ' FindStripBounded does.
                 Return Nothing
             End Get
         End Property

@@ -302,8 +302,7 @@ Partial Public Class frmMain
             ' An empty tuple means there is no drop target, so the drop is ignored.
             If e.NodeTuple.IsEmpty Then Return
             If e.Data.GetDataPresent(GetType(TreeNodeComponent)) Then
-                Dim draggedClass As Type = GetType(TreeNodeComponent)
-                Dim draggedNode As TreeNodeComponent = DirectCast(e.Data.GetData(draggedClass), TreeNodeComponent)
+                Dim draggedNode As TreeNodeComponent = DirectCast(e.Data.GetData(GetType(TreeNodeComponent)), TreeNodeComponent)
 
                 ' Dropping a node onto itself does nothing.
                 If Not draggedNode.Equals(e.NodeTuple.NodeTarget) Then
@@ -326,8 +325,7 @@ Partial Public Class frmMain
         ''' itself or its current parent (whatever the hint), and when the target is one of its own
         ''' descendants.
         ''' </summary>
-        Private Sub m_DragOverFromNodeEx(ByVal e As TreeViewEx.DragEventArgsEx)
-            Dim pt As Point = m_Tree.PointToClient(New Point(e.X, e.Y))
+        Private Sub DragOverFromNodeEx(ByVal e As TreeViewEx.DragEventArgsEx)
             Dim draggedNode As TreeNodeComponent = DirectCast(e.Data.GetData(GetType(TreeNodeComponent)), TreeNodeComponent)
             Dim targetNode As TreeNodeComponent = DirectCast(e.NodeTuple.NodeTarget, TreeNodeComponent)
             If targetNode Is Nothing Then
@@ -341,11 +339,10 @@ Partial Public Class frmMain
                 ElseIf draggedNode Is targetNode OrElse draggedNode.Parent Is targetNode Then
                     e.Effect = DragDropEffects.None
                 Else
-                    Dim node2 As TreeNodeComponent = draggedNode
                     ' Walks up from the target. Meeting the dragged node means the target lies
                     ' inside it, and moving there would make the node its own ancestor.
                     While (targetNode IsNot Nothing)
-                        If targetNode Is node2 Then
+                        If targetNode Is draggedNode Then
                             e.Effect = DragDropEffects.None
                             Exit Sub
                         End If
@@ -360,7 +357,7 @@ Partial Public Class frmMain
         ''' Files dragged in from outside may only land on a MenuNode. The target is selected so the
         ''' user sees where the drop will go.
         ''' </summary>
-        Private Sub m_DragOverFromExplorer(ByVal e As System.Windows.Forms.DragEventArgs)
+        Private Sub DragOverFromExplorer(ByVal e As System.Windows.Forms.DragEventArgs)
             Try
                 Dim pt As Point = m_Tree.PointToClient(New Point(e.X, e.Y))
                 Dim targetNode As TreeNodeComponent = DirectCast(m_Tree.GetNodeAt(pt), TreeNodeComponent)

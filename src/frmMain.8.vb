@@ -234,7 +234,7 @@ Partial Public Class frmMain
 
 #Region " Drag/Drop "
         Private Sub m_Tree_DragOverEx(ByVal sender As Object, ByVal e As TreeViewEx.DragEventArgsEx)
-            m_DragOverFromNodeEx(e)
+            DragOverFromNodeEx(e)
         End Sub
 
         Private Sub m_Tree_ItemDrag(ByVal sender As Object, ByVal e As ItemDragEventArgs) Handles m_Tree.ItemDrag
@@ -246,7 +246,7 @@ Partial Public Class frmMain
 
         Private Sub m_Tree_DragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles m_Tree.DragOver
             If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-                m_DragOverFromExplorer(e)
+                DragOverFromExplorer(e)
             End If
         End Sub
 
