@@ -575,9 +575,9 @@ Public Class frmFilesList
         NewNode.Tag = "file"
     End Sub
 
-    Private Sub AddFolder(ByVal sNomFile As String, ByVal defaultChecked As Boolean)
-        sNomFile = AbsoluteToRelative(sNomFile)
-        Dim sStruct As String() = sNomFile.Split("\"c)
+    Private Sub AddFolder(ByVal sFolder As String, ByVal defaultChecked As Boolean)
+        sFolder = AbsoluteToRelative(sFolder)
+        Dim sStruct As String() = sFolder.Split("\"c)
         Dim NewNode As TreeNode = treeZipFiles.Nodes(0)
         'Items(nPos) è il nome del file
         'il path comprende un folder ROOT che viene ignorato

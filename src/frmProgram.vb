@@ -158,9 +158,9 @@ Public Class frmProgram
         ' The resource lists are split on ';'. Their order must follow the integer values of
         ' MenuAutorunMode, FormWindowState and MenuActionOnExe, because Datasource and btnOK_Click
         ' use those values as indexes.
-        cmbProgramAutorunMode.Items.AddRange(CType(MyResources.LST_AUTOEXECUTE, String).Split(";"c))
-        cmbProgramWindowState.Items.AddRange(CType(MyResources.LST_WINDOW_STATE, String).Split(";"c))
-        cmbProgramActionOnExe.Items.AddRange(CType(MyResources.LST_ACTION_ON_EXE, String).Split(";"c))
+        cmbProgramAutorunMode.Items.AddRange(MyResources.LST_AUTOEXECUTE.Split(";"c))
+        cmbProgramWindowState.Items.AddRange(MyResources.LST_WINDOW_STATE.Split(";"c))
+        cmbProgramActionOnExe.Items.AddRange(MyResources.LST_ACTION_ON_EXE.Split(";"c))
     End Sub
 
     Public Shared Sub Edit(ByVal oMenuItem As MenuItem, ByVal Owner As Form)
@@ -570,10 +570,10 @@ Public Class frmProgram
                             ' list is loaded only on the first visit to this tab. Later loads come
                             ' from the section option buttons, so a link changed after that first
                             ' visit is not reflected until a section is clicked.
-                            Static bToInit As Boolean = False
-                            If Not bToInit Then
+                            Static bInitialized As Boolean = False
+                            If Not bInitialized Then
                                 m_AssociationController.LoadList()
-                                bToInit = True
+                                bInitialized = True
                             End If
 
                             Dim sCAFEINI As String = Path.Combine(Globals.CurrentDir, "prisania\Bin\cafe\cafe.ini")
@@ -643,17 +643,17 @@ Public Class frmProgram
     End Sub
 
     Private Sub txtProgramLink_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtProgramLink.Validated
-        Dim bIsNotExecutable As Boolean = False
+        Dim bIsExecutable As Boolean = False
         Try
             m_LinkType = MenuLeaf.GetLinkType(txtProgramLink.Text)
             ' This flag is True when the link is an executable, and EnableFields(True) then
             ' enables the executable-only fields. If GetLinkType throws, the flag stays False and
             ' m_LinkType keeps its previous value.
-            bIsNotExecutable = (m_LinkType = MenuLinkType.Executable)
+            bIsExecutable = (m_LinkType = MenuLinkType.Executable)
             mShowIfIsValidLink()
         Catch ex As Exception
         End Try
-        EnableFields(bIsNotExecutable)
+        EnableFields(bIsExecutable)
     End Sub
 
     Private Sub txtProgramLink_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtProgramLink.DragDrop
@@ -884,8 +884,7 @@ Public Class frmProgram
 
         txtMailToCmd.Enabled = chkMailToActive.Checked
         If txtMailToCmd.Enabled AndAlso String.IsNullOrEmpty(txtMailToCmd.Text) Then
-            Dim _generator As String = Me.txtProgramLink.Text.ToLower
-            If _generator.Contains("thunderbird") Then
+            If Me.txtProgramLink.Text.ToLower.Contains("thunderbird") Then
                 txtMailToCmd.Text = """$ASuite\" & pgm & """ -compose ""%1"""
             Else
                 txtMailToCmd.Text = """$ASuite\" & pgm & """ <parameter> ""%1"""

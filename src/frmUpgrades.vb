@@ -84,7 +84,7 @@ Public Class frmUpgrades
             Catch
                 Try
                     ' Fallback is the oldest pubDate, capped at today. With items from 3 and 10
-                    ' days ago, the picker shows 3 days ago... no, 10 days ago, so every item gets
+                    ' days ago, the picker shows 10 days ago, so every item gets
                     ' the new badge.
                     Dim oDateMin As DateTime = DateTime.Today
                     ' cerco la data minore nella mia lista di upgrades
@@ -215,7 +215,7 @@ Public Class frmUpgrades
         Handles grdUpgrades.CellContentClick
         ' Column 1 is the Name link. Under the "it" culture the URL is used as is; otherwise
         ' "/main/" becomes "/en/".
-        If e.ColumnIndex = 1 AndAlso e.RowIndex > -1 Then
+        If e.ColumnIndex = GridCells.Name AndAlso e.RowIndex > -1 Then
             If Controller.CultureController.GetCurrentCulture = "it" Then
                 Call Controller.ItemShell.ExecuteExplorer(Me.m_ListUpgradedPgmView(e.RowIndex).WppURL)
             Else
@@ -251,7 +251,7 @@ Public Class frmUpgrades
             ' publish date.
             If e.ColumnIndex < 2 Then
                 e.ToolTipText = Message.SplitToolTip(m_ListUpgradedPgmView(e.RowIndex).MenuItem.Description, 80)
-            ElseIf e.ColumnIndex = 8 Then
+            ElseIf e.ColumnIndex = GridCells.[New] Then
                 e.ToolTipText = m_ListUpgradedPgmView(e.RowIndex).pubDate.ToLongDateString()
             Else
                 e.ToolTipText = ""
@@ -266,29 +266,28 @@ Public Class frmUpgrades
         Try
             '  enum GridCells name, currentversion, currentrevision, newversion, newrevision, [new]
             Select Case e.ColumnIndex
-                Case 0
+                Case GridCells.Icon
                     e.Value = m_ListUpgradedPgmView(e.RowIndex).MenuItem.Icon
-                Case 1
+                Case GridCells.Name
                     e.Value = m_ListUpgradedPgmView(e.RowIndex).MenuItem.Text
-                Case 2
+                Case GridCells.CurrentVersion
                     e.Value = m_ListUpgradedPgmView(e.RowIndex).MenuItem.SoftwareVersion
-                Case 3
+                Case GridCells.CurrentRevision
                     e.Value = m_ListUpgradedPgmView(e.RowIndex).MenuItem.XRevision
-                Case 4
+                Case GridCells.NewVersion
                     e.Value = m_ListUpgradedPgmView(e.RowIndex).Version
-                Case 5
+                Case GridCells.NewRevision
                     e.Value = m_ListUpgradedPgmView(e.RowIndex).Revision
-                Case 6
+                Case GridCells.IsLinked
                     ' The link icon needs both a non-empty WppURL and a WppURLID equal to the
                     ' matched one; an equal URL alone is not enough.
-                    Dim menu As String = m_ListUpgradedPgmView(e.RowIndex).MenuItem.WppURL
-                    If menu <> "" AndAlso
+                    If m_ListUpgradedPgmView(e.RowIndex).MenuItem.WppURL <> "" AndAlso
                         m_ListUpgradedPgmView(e.RowIndex).MenuItem.WppURLID = m_ListUpgradedPgmView(e.RowIndex).WppURLID Then
                         e.Value = My.Resources.IMG_APP_LINK
                     Else
                         e.Value = Nothing
                     End If
-                Case 7
+                Case GridCells.Language
                     Select Case m_ListUpgradedPgmView(e.RowIndex).Language
                         Case "IT"
                             e.Value = My.Resources.IMG_IT
@@ -297,7 +296,7 @@ Public Class frmUpgrades
                         Case Else
                             e.Value = Nothing
                     End Select
-                Case 8
+                Case GridCells.[New]
                     ' Only the date parts are compared, so an item published on the picker's day
                     ' still gets the badge.
                     If m_ListUpgradedPgmView(e.RowIndex).pubDate.Date >= Me.dtpLastPubDate.Value.Date Then

@@ -47,8 +47,6 @@ Namespace My
                     peldeVio.Controller.CultureController.OnStart()
                     peldeVio.Controller.SubstController.OnStart()
 
-                    Dim bDone As Boolean = True
-
                     Dim l As New List(Of String)()
                     l.Add("BrowseFolderDescription")
                     l.Add("VirtualDriveDescription")
